@@ -1,0 +1,4 @@
+Partial Public Class FormConfig
+    Inherits ComponentFactory.Krypton.Toolkit.KryptonForm
+
+End Class

@@ -1,0 +1,56 @@
+Partial Class FormConfig
+    Inherits ComponentFactory.Krypton.Toolkit.KryptonForm
+
+    Friend WithEvents txt_TaskTrayBackColor As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_TaskTray As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents nud_TaskTrayOpacity As ComponentFactory.Krypton.Toolkit.KryptonNumericUpDown
+    Friend WithEvents lbl_TaskTrayFontColor As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents cbtn_TaskTrayFontColor As ComponentFactory.Krypton.Toolkit.KryptonColorButton
+    Friend WithEvents gpb_Time As System.Windows.Forms.GroupBox
+    Friend WithEvents chk_TimeLabel As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents gpb_Channel As System.Windows.Forms.GroupBox
+    Friend WithEvents chk_ChannelLabel As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents lbl_ScheduleGet As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents lbl_ScheduleGet2 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents txt_ScheduleGet As ComponentFactory.Krypton.Toolkit.KryptonMaskedTextBox
+    Friend WithEvents cld_ReserveRunColor As System.Windows.Forms.ColorDialog
+    Friend WithEvents cld_TaskTrayBackColor As System.Windows.Forms.ColorDialog
+    Friend WithEvents btn_ActRecDown As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents btn_GetRecDown As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents btn_ActEpgDown As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents btn_GetEpgDown As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents btn_ActRecUp As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents btn_GetRecUp As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents btn_ActEpgUp As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents btn_GetEpgUp As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents lbl_Plugin7 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents dgv_GenreColor As ComponentFactory.Krypton.Toolkit.KryptonDataGridView
+    Friend WithEvents dgv_GenreColorSub As ComponentFactory.Krypton.Toolkit.KryptonDataGridView
+    Friend WithEvents GENRE_MAIN2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents GENRE_SUB As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents COLOR_SUB As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents GENRE_MAIN As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents COLOR_MAIN As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents btn_GenreColorSub As System.Windows.Forms.Button
+    Friend WithEvents btn_GenreColor As System.Windows.Forms.Button
+    Friend WithEvents KryptonLabel2 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents KryptonLabel1 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents KryptonLabel3 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents cld_GenreColor As System.Windows.Forms.ColorDialog
+    Friend WithEvents cld_GenreColorSub As System.Windows.Forms.ColorDialog
+    Friend WithEvents btn_ChannelEdit As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents btn_GetEpgConfig As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents btn_ActRecConfig As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents btn_GetRecConfig As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents btn_ActEpgConfig As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Public WithEvents lib_ChannelMaster As ComponentFactory.Krypton.Toolkit.KryptonListBox
+    Friend WithEvents chk_ChannelLabelBR As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents fnt_TimeLabel As ComponentFactory.Krypton.Toolkit.KryptonComboBox
+    Friend WithEvents nud_TimeLabel As ComponentFactory.Krypton.Toolkit.KryptonNumericUpDown
+    Friend WithEvents fnt_ChannelLabel As ComponentFactory.Krypton.Toolkit.KryptonComboBox
+    Friend WithEvents nud_ChannelLabel As ComponentFactory.Krypton.Toolkit.KryptonNumericUpDown
+    Friend WithEvents chk_FinishMessage As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents chk_ScrollInertia As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents chk_StartupGetRec As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+End Class

@@ -1,0 +1,70 @@
+Partial Class FormMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lbl_Time2 As System.Windows.Forms.Label
+    Friend WithEvents txt_EndTime As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents txt_StartTime As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents lbl_Time As System.Windows.Forms.Label
+    Friend WithEvents btn_Clear As System.Windows.Forms.Button
+    Friend WithEvents lbl_Detail As System.Windows.Forms.Label
+    Friend WithEvents cmb_Broadcast As System.Windows.Forms.ComboBox
+    Friend WithEvents txt_Detail As System.Windows.Forms.TextBox
+    Friend WithEvents dtp_Date As System.Windows.Forms.DateTimePicker
+    Friend WithEvents lbl_Title As System.Windows.Forms.Label
+    Friend WithEvents txt_Title As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Save As System.Windows.Forms.Button
+    Friend WithEvents btn_Cancel As System.Windows.Forms.Button
+    Friend WithEvents rbo_Date As System.Windows.Forms.RadioButton
+    Friend WithEvents rbo_Week As System.Windows.Forms.RadioButton
+    Friend WithEvents cmb_Date1 As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl_Channel As System.Windows.Forms.Label
+    Friend WithEvents cmb_Setting As System.Windows.Forms.ComboBox
+    Friend WithEvents gb_ConfigSet As System.Windows.Forms.GroupBox
+    Friend WithEvents lbl_PreTime As System.Windows.Forms.Label
+    Friend WithEvents lbl_Time3 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Genre As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl_Genre As System.Windows.Forms.Label
+    Friend WithEvents cmb_Enc_type As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl_Enc_type As System.Windows.Forms.Label
+    Friend WithEvents cmb_Channel_list As System.Windows.Forms.ComboBox
+    Friend WithEvents cmb_Disc As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl_Vrate As System.Windows.Forms.Label
+    Friend WithEvents cmb_Vbitrate As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl_Auto_delete As System.Windows.Forms.Label
+    Friend WithEvents cmb_Folder As System.Windows.Forms.ComboBox
+    Friend WithEvents cmb_Amode As System.Windows.Forms.ComboBox
+    Friend WithEvents cmb_Rec_priority As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl_Rec_priority As System.Windows.Forms.Label
+    Friend WithEvents cmb_Vrate As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl_Disc As System.Windows.Forms.Label
+    Friend WithEvents cmb_Auto_delete As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl_BAudioAutoChapter As System.Windows.Forms.Label
+    Friend WithEvents cmb_CM_Chapter As System.Windows.Forms.ComboBox
+    Friend WithEvents cmb_MagicChapter As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl_MagicChapter As System.Windows.Forms.Label
+    Friend WithEvents cmb_BAudioAutoChapter As System.Windows.Forms.ComboBox
+    Friend WithEvents cmb_Edge_left As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl_Edge_left As System.Windows.Forms.Label
+    Friend WithEvents cmb_LVoice As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl_LVoice As System.Windows.Forms.Label
+    Friend WithEvents cmb_Dvdr As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl_Dvdr As System.Windows.Forms.Label
+    Friend WithEvents lbl_CM_Chapter As System.Windows.Forms.Label
+    Friend WithEvents btn_ConfigSetSave As System.Windows.Forms.Button
+    Friend WithEvents btn_ConfigSetDel As System.Windows.Forms.Button
+    Friend WithEvents btn_Config As System.Windows.Forms.Button
+    Friend WithEvents lbl_BExec As System.Windows.Forms.Label
+    Friend WithEvents chk_BExec As System.Windows.Forms.CheckBox
+    Friend WithEvents cmb_BAutoChapter As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl_BAutoChapter As System.Windows.Forms.Label
+    Friend WithEvents cmb_BDvdAutoChapter As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl_BDvdAutoChapter As System.Windows.Forms.Label
+    Friend WithEvents cmb_Aspect As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl_Aspect As System.Windows.Forms.Label
+    Friend WithEvents lbl_BVPerform As System.Windows.Forms.Label
+    Friend WithEvents cmb_BVPerform As System.Windows.Forms.ComboBox
+    Friend WithEvents btn_Del As System.Windows.Forms.Button
+    Friend WithEvents btn_TimeChange As System.Windows.Forms.Button
+
+    Private Shared dv_Setting As System.Data.DataView = Nothing
+End Class

@@ -13,6 +13,7 @@ Partial Class ClassMain
     Private Shared serializer As System.Xml.Serialization.XmlSerializer
     Private Shared _mutex As System.Threading.Mutex
     Private Shared FileName As String = ""
+    Private Shared [File] As IO.File
     Private Shared dv_Program As System.Data.DataView = Nothing
     Private Shared dv_UserChannel As System.Data.DataView = Nothing
     Public Shared cmd_FileName As String = ""

@@ -1588,7 +1588,7 @@ Class ClassMain
                 sr.WriteLine(line_tmp)
             End Using
 
-            FormMain.ToolStripStatusLabel1.Text = CStr(DateAndTime.Now) + "：エラーが発生しました。「" + p + "」をご確認ください。"
+            CType(Application.OpenForms("FormMain"), FormMain).ToolStripStatusLabel1.Text = CStr(DateAndTime.Now) + "：エラーが発生しました。「" + p + "」をご確認ください。"
         Catch ex As Exception
 
         End Try

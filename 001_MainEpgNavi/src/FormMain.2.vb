@@ -125,7 +125,7 @@ Partial Public Class FormMain
 
         End Try
     End Sub
-    Private Sub FormMain_Load(sender As Object, e As EventArgs)
+    Private Sub FormMain_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
             Me.SuspendLayout()
             'タブ領域のコントロール
@@ -262,6 +262,7 @@ Partial Public Class FormMain
             ' continues; anything else closes the form.
             If File.Exists(Path_User_Channel) = False Then
                 Dim config_Channel As FormConfig = New FormConfig
+                config_Channel.cls_Config = cls_Config
                 If config_Channel.ShowDialog() = DialogResult.Yes Then
                     '設定保存
                     serializer = New XmlSerializer(GetType(ClassConfig))

@@ -18,6 +18,9 @@ Partial Public Class FormMain
         Dim i As Integer
         Try
             '枠色・フォント・色の作成
+            pen_Program = New Pen(Color.Gray, 1)
+            pen_BeforeSelect = New Pen(Color.White, 2)
+            pen_CurrentSelect = New Pen(Color.Red, 2)
             brs_Time = New SolidBrush(Get_Color(cls_Config.cbtn_Time, Color.Black))
             If cls_Config.chk_TimeBold Then
                 fnt_Time = New Font(cls_Config.fnt_Time, cls_Config.nud_Time, FontStyle.Bold)
@@ -202,7 +205,7 @@ Partial Public Class FormMain
     ''' <remarks>
     ''' FormMain終了時に呼ばれます。
     ''' 通知アイコンの破棄・設定データの書き込み・過去データファイルの削除 を行います。</remarks>
-    Private Sub FormMain_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub FormMain_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         Dim ary As ArrayList
         Dim strs() As String
         Dim str As String

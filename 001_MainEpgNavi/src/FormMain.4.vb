@@ -17,7 +17,6 @@ Partial Public Class FormMain
     '========================
     '=====ドラッグイベント=====
     '========================
-    Private Const VK_DOWN As Integer = &H28
     'TabMain
     '番組表のパネル
 

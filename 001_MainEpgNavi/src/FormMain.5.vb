@@ -346,4 +346,125 @@ Partial Public Class FormMain
     '■□■□■□■□■□■□■□■□■□■□■□■□■□■□■□■□■□■□■□■□■□■□■□■□■□■□
     '■□■□■□■□■□■□■□■□■□■□■□■□■□■□■□■□■□■□■□■□■□■□■□■□■□■□
 
+    ' Week view: the columns are the broadcast days of Current_Channel, from today's (yesterday's
+    ' before 05:00) as in Draw_Program.
+    Private Sub Draw_Reserved_Week()
+
+        Dim DDay As Date
+        Dim Draw_Day As Date
+        Dim Sub_TF As Boolean
+        Dim Flag_Sun As Boolean
+
+        If IsNothing(dv_Reserved) Then Exit Sub
+
+        Try
+
+            dv_Reserved.RowFilter = "CHANNEL_CODE = '" & Current_Channel & "' "
+
+            For FL As Integer = 0 To dv_Reserved.Count - 1
+                For Day As Integer = 0 To cls_Config.cmb_GetEpgDays - 1
+
+                    If Now.Hour >= 0 And Now.Hour <= 4 Then
+                        DDay = Now.Date.AddDays(Day - 1)
+                    Else
+                        DDay = Now.Date.AddDays(Day)
+                    End If
+
+                    ' A slot before 05:00 airs on the calendar day after its column.
+                    Sub_TF = dv_Reserved(FL).Row("START_TIME").ToString >= "05:00"
+                    If Sub_TF = True Then Draw_Day = DDay Else Draw_Day = DDay.AddDays(1)
+
+                    If dv_Reserved(FL).Row("LOOP_DATE").ToString <> "" Then
+                        Flag_Sun = InStr(dv_Reserved(FL).Row("LOOP_DATE").ToString, ClassMain.disp_Week(Draw_Day.DayOfWeek)) > 0
+                    Else
+                        Flag_Sun = dv_Reserved(FL).Row("START_DATE_Y").ToString & dv_Reserved(FL).Row("START_DATE_M").ToString & dv_Reserved(FL).Row("START_DATE_D").ToString = Format(Draw_Day, "yyyyMMdd")
+                    End If
+
+                    ' As in Draw_Reserved, a reservation that ended before the column's day is left out.
+                    If dv_Reserved(FL).Row("END_DATE_Y").ToString <> "" And dv_Reserved(FL).Row("END_DATE_M").ToString <> "" And dv_Reserved(FL).Row("END_DATE_D").ToString <> "" Then
+                        If Mid(dv_Reserved(FL).Row("END_DATE_Y").ToString, 3, 2) & dv_Reserved(FL).Row("END_DATE_M").ToString & dv_Reserved(FL).Row("END_DATE_D").ToString < Format(DDay, "yyMMdd") Then
+                            Flag_Sun = False
+                        End If
+                    End If
+
+                    If Flag_Sun = True Then Draw_Reserve_Sub(dv_Reserved, FL, Day, Sub_TF)
+
+                Next
+            Next
+
+            dv_Reserved.RowFilter = ""
+
+        Catch ex As Exception
+            ClassMain.Write_Error("Draw_Reserved_Week", ex.Message)
+        End Try
+
+    End Sub
+
+    ' Draws reservation Row of Dv as a box over column Column of the grid. The box is named
+    ' "FILE_NAME:ID", which pb_Reserved_MouseDown and the act_rec plug-ins read back. SameDay is
+    ' False for a slot before 05:00 that airs the morning after the column's day.
+    Private Sub Draw_Reserve_Sub(ByVal Dv As DataView, ByVal Row As Integer, ByVal Column As Integer, ByVal SameDay As Boolean)
+
+        Dim HourS, MinS, HourE, MinE As Integer
+        Dim Tarea_Top, Tarea_Bottom As Integer
+        Dim Box_Color As Color
+        Dim Image As Bitmap
+        Dim Draw_Gr As Graphics
+        Dim pb As PictureBox
+
+        Try
+
+            ' A title match on a channel the user has not registered gives -1.
+            If Column < 0 Then Exit Sub
+
+            HourS = CInt(Mid(Dv(Row).Row("START_TIME").ToString, 1, 2))
+            MinS = CInt(Mid(Dv(Row).Row("START_TIME").ToString, 4, 2))
+            HourE = CInt(Mid(Dv(Row).Row("END_TIME").ToString, 1, 2))
+            MinE = CInt(Mid(Dv(Row).Row("END_TIME").ToString, 4, 2))
+
+            ' As in Draw_Program, a slot across 05:00 starts at the top on its own day, and ends at
+            ' the bottom when it belongs to the next morning.
+            If HourS <= 4 And HourE >= 5 Then
+                If SameDay = True Then
+                    HourS = 5 : MinS = 0
+                Else
+                    HourE = 4 : MinE = 59
+                End If
+            End If
+            If HourE = 5 And MinE = 0 Then HourE = 4 : MinE = 59
+
+            Tarea_Top = ClassMain.time_cal(HourS, MinS, 0)
+            Tarea_Bottom = ClassMain.time_cal(HourE, MinE, 0)
+            If Tarea_Bottom - Tarea_Top <= 0 Then Exit Sub
+
+            ' A reservation whose recording is off takes the colour of the setting.
+            If Dv(Row).Row("RUN_FLAG").ToString = "True" Then
+                Box_Color = ClassMain.Get_Color(Dv(Row).Row("COLOR").ToString, Color.Red)
+            Else
+                Box_Color = ClassMain.Get_Color(cls_Config.txt_ReserveRunColor, Color.Gray)
+            End If
+
+            Image = New Bitmap(Channel_Width - 1, Tarea_Bottom - Tarea_Top)
+            Draw_Gr = Graphics.FromImage(Image)
+            Draw_Gr.Clear(Color.FromArgb(cls_Config.nud_ReserveOpacity, Box_Color))
+            Draw_Gr.DrawRectangle(New System.Drawing.Pen(Box_Color, 2), 1, 1, Image.Width - 2, Image.Height - 2)
+            Draw_Gr.Dispose()
+
+            pb = New PictureBox
+            pb.Name = Dv(Row).Row("FILE_NAME").ToString & ":" & Dv(Row).Row("ID").ToString
+            pb.BackColor = Color.Transparent
+            pb.Location = New Point(Column * Channel_Width - Column, Tarea_Top)
+            pb.Size = Image.Size
+            pb.Image = Image
+            AddHandler pb.MouseDown, AddressOf pb_Reserved_MouseDown
+            AddHandler pb.DoubleClick, AddressOf pb_Reserved_DoubleClick
+            pb_Program.Controls.Add(pb)
+            pb.BringToFront()
+
+        Catch ex As Exception
+            ClassMain.Write_Error("Draw_Reserve_Sub", ex.Message)
+        End Try
+
+    End Sub
+
 End Class

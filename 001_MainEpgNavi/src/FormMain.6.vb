@@ -630,6 +630,124 @@ ErrExit:
 
     End Sub
 
+    '番組をクリックした場合（選択・ツールチップ・右クリックメニュー・ドラッグ開始）
+    Private Sub pb_Program_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs)
+
+        Try
+
+            ' A new press stops a glide that is still running.
+            Timer_Scroll.Enabled = False
+            Distance_Scroll_Point = New Point(0, 0)
+            Move_Count = 0
+
+            ScrollPt = e.Location
+            pb_Program_Select()
+
+            If e.Button = MouseButtons.Right Then
+                cms_Program.Show(pb_Program, e.Location)
+            ElseIf e.Button = MouseButtons.Left Then
+                ToolTip1.SetToolTip(pb_Program, "")
+                If cls_Config.chk_ToolTip = True Then
+                    ToolTip1.AutomaticDelay = cls_Config.nud_ToolTipTime
+                    ToolTip1.AutoPopDelay = cls_Config.nud_ToolTipDelTime
+                    ToolTip1.SetToolTip(pb_Program, str_ToolTip)
+                End If
+                ' The grabbed point of the grid; a drag keeps it under the cursor.
+                Flag_MouseDown = True
+                Scroll_Point = e.Location
+            End If
+
+        Catch ex As Exception
+
+            ClassMain.Write_Error("pb_Program_MouseDown", ex.Message)
+
+        End Try
+
+    End Sub
+
+    'ドラッグで番組表をスクロール
+    Private Sub pb_Program_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs)
+
+        Try
+
+            If Flag_MouseDown = True And cls_Config.chk_Scroll = True Then
+                ' e is relative to the grid, so the step is how far the cursor left the grabbed
+                ' point. The same step is what Timer_Scroll_Tick glides on with.
+                Distance_Scroll_Point = New Point(e.X - Scroll_Point.X, e.Y - Scroll_Point.Y)
+                pnl_ProgramMain.AutoScrollPosition = New Point(0 - pnl_ProgramMain.AutoScrollPosition.X - Distance_Scroll_Point.X, 0 - pnl_ProgramMain.AutoScrollPosition.Y - Distance_Scroll_Point.Y)
+                pb_RowHeader.Top = pb_Program.Top
+                pb_ColumnHeader.Left = pb_Program.Left
+                Move_Count += 1
+            End If
+
+        Catch ex As Exception
+
+            ClassMain.Write_Error("pb_Program_MouseMove", ex.Message)
+
+        End Try
+
+    End Sub
+
+    'ドラッグ終了（慣性スクロール開始）
+    Private Sub pb_Program_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs)
+
+        Try
+
+            Flag_MouseDown = False
+
+            ' A drag of 10 moves or more glides on (Timer_Scroll_Tick), slowing down each tick.
+            If cls_Config.chk_Scroll = True And cls_Config.chk_ScrollInertia = True And Move_Count >= 10 Then
+                Timer_Count = 0
+                Timer_Count2 = 10
+                Timer_Scroll.Interval = 20
+                Timer_Scroll.Enabled = True
+            End If
+
+        Catch ex As Exception
+
+            ClassMain.Write_Error("pb_Program_MouseUp", ex.Message)
+
+        End Try
+
+    End Sub
+
+    'タブの描画（土曜は青、日曜は赤、選択中は太字）
+    Private Sub TabControl_DrawItem(ByVal sender As Object, ByVal e As DrawItemEventArgs)
+
+        Dim sf As New StringFormat
+        Dim brs As Brush
+        Dim fnt As Font = e.Font
+
+        Try
+
+            sf.Alignment = StringAlignment.Center
+            sf.LineAlignment = StringAlignment.Center
+
+            If InStr(tab_Main.TabPages(e.Index).Text, "(土)") > 0 Then
+                brs = New SolidBrush(Color.Blue)
+            ElseIf InStr(tab_Main.TabPages(e.Index).Text, "(日)") > 0 Then
+                brs = New SolidBrush(Color.Red)
+            Else
+                brs = New SolidBrush(Color.Black)
+            End If
+
+            If e.Index = tab_Main.SelectedIndex Then
+                e.Graphics.FillRectangle(New SolidBrush(SystemColors.Window), e.Bounds)
+                fnt = New Font(e.Font, FontStyle.Bold)
+            Else
+                e.Graphics.FillRectangle(New SolidBrush(SystemColors.Control), e.Bounds)
+            End If
+
+            e.Graphics.DrawString(tab_Main.TabPages(e.Index).Text, fnt, brs, e.Bounds, sf)
+
+        Catch ex As Exception
+
+            ClassMain.Write_Error("TabControl_DrawItem", ex.Message)
+
+        End Try
+
+    End Sub
+
 #Region " Windows フォーム デザイナで生成されたコード "
 #End Region
 

@@ -26,6 +26,42 @@ Partial Public Class FormMain
         End Try
     End Sub
 
+    ' Double-clicking a channel's header shows that channel's week (one column a day, one tab a
+    ' channel); double-clicking again goes back to the day view.
+    Private Sub pb_ColumnHeader_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim ColumnCount As Integer
+        Try
+            If Week_Mode = True Then
+                Week_Mode = False
+                Create_Tab()
+                ColumnCount = dv_UserChannel.Count
+            Else
+                ' The double-click comes with the mouse position, as MouseDown's does.
+                Current_Channel = dv_UserChannel.Item(CType(e, MouseEventArgs).X \ Channel_Width).Row.Item("CHANNEL_CODE")
+                Week_Mode = True
+                Create_ChannelTab()
+                tab_Main.SelectTab(Current_Channel)
+                ColumnCount = cls_Config.cmb_GetEpgDays
+            End If
+            pnl_ProgramMain.Controls.Clear()
+            pb_Program = New PictureBox
+            pnl_ProgramMain.Controls.Add(pb_Program)
+            pb_Program.Location = New Point(0, 0)
+            pb_Program.Size = New Size(ColumnCount * Channel_Width - ColumnCount + 2, OneHour_Height * 24)
+            AddHandler pb_Program.MouseDown, AddressOf pb_Program_MouseDown
+            AddHandler pb_Program.MouseMove, AddressOf pb_Program_MouseMove
+            AddHandler pb_Program.MouseUp, AddressOf pb_Program_MouseUp
+            AddHandler pb_Program.Click, AddressOf pb_Program_Click
+            AddHandler pb_Program.DoubleClick, AddressOf pb_Program_DoubleClick
+            AddHandler pb_Program.MouseLeave, AddressOf pb_Program_MouseLeave
+            AddHandler pb_Program.MouseHover, AddressOf pb_Program_MouseHover
+            img_Program = New Bitmap(ColumnCount * Channel_Width - ColumnCount + 2, OneHour_Height * 24)
+            ReDraw_Program()
+        Catch ex As Exception
+            Write_Error("pb_ColumnHeader_DoubleClick", ex.Message)
+        End Try
+    End Sub
+
     Private Sub mnu_ChannelURL_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
             Dim mnu As ToolStripMenuItem = CType(sender, ToolStripMenuItem)

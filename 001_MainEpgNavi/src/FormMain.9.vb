@@ -293,7 +293,7 @@ Partial Public Class FormMain
         End Try
     End Sub
 
-    Private Sub FormMain_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub FormMain_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         Try
             ' Keys act only while the program panel has focus.
             If pnl_ProgramMain.Focused = True Then
@@ -310,7 +310,7 @@ Partial Public Class FormMain
         End Try
     End Sub
 
-    Private Sub FormMain_Resize(sender As Object, e As System.EventArgs)
+    Private Sub FormMain_Resize(sender As Object, e As System.EventArgs) Handles MyBase.Resize
         ' The headers are realigned only once all three picture boxes exist.
         If pb_Program Is Nothing = False And pb_RowHeader Is Nothing = False And pb_ColumnHeader Is Nothing = False Then
             pb_RowHeader.Top = pb_Program.Top

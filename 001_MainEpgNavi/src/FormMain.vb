@@ -41,7 +41,7 @@ Partial Public Class FormMain
     ''' The Hashtable indexer returns Nothing for a missing key instead of throwing, so every lookup
     ''' result needs a Nothing check.
     ''' </summary>
-    Private hash_Icon As Hashtable
+    Private hash_Icon As New Hashtable
     Private hash_Tuner As SortedList
 
     ' hash
@@ -50,10 +50,10 @@ Partial Public Class FormMain
 
 
     ' Array
-    Private ary_ChannelCode As ArrayList
-    Private ary_Keyword As ArrayList
-    Private ary_SearchHitID As ArrayList
-    Private ary_ChaseList As ArrayList
+    Private ary_ChannelCode As New ArrayList
+    Private ary_Keyword As New ArrayList
+    Private ary_SearchHitID As New ArrayList
+    Private ary_ChaseList As New ArrayList
 
     'Color
     Private line_black As Color
@@ -196,10 +196,10 @@ Partial Public Class FormMain
     Dim ActEpg_Thread As Threading.Thread
 
     ' Form
-    Public frm_Search As FormSearch
-    Public frm_Notify As FormNotify
-    Public frm_Calendar As FormCalendar
-    Dim frm_Chase As FormChase
+    Public frm_Search As New FormSearch
+    Public frm_Notify As New FormNotify
+    Public frm_Calendar As New FormCalendar
+    Dim frm_Chase As New FormChase
 
     'StructScroll
     Public Scroll_Point As Point
@@ -217,11 +217,11 @@ Partial Public Class FormMain
     Public Const CryptoKey As String = "YOUR_CRYPTO_KEY"
 
     ' ****** Delegate ******
-    Public dlg_GetEpg As GetEpgDelegate
-    Dim dlg_DownFinish As DownFinishDelegate
-    Dim dlg_GetRecFinish As GetRecFinishDelegate
-    Dim dlg_ActEpgFinish As ActEpgFinishDelegate
-    Dim dlg_ActRecFinish As ActRecFinishDelegate
+    Public dlg_GetEpg As New GetEpgDelegate(AddressOf GetEpg)
+    Dim dlg_DownFinish As New DownFinishDelegate(AddressOf Down_Finish)
+    Dim dlg_GetRecFinish As New GetRecFinishDelegate(AddressOf GetRecFinish)
+    Dim dlg_ActEpgFinish As New ActEpgFinishDelegate(AddressOf ActEpgFinish)
+    Dim dlg_ActRecFinish As New ActRecFinishDelegate(AddressOf ActRecFinish)
 
     '*** OpenTuner用
     Dim listener As TcpListener

@@ -368,6 +368,24 @@ Partial Public Class FormSearch
     End Sub
 #End Region
 
+#Region "キーワードお気に入り保存"
+    ''' <summary>
+    ''' Rewrites keyword_favorite.txt from lst_Favorite, one keyword a line, which FormMain's
+    ''' search bar (登) and Read_KeywordFavorite read back.
+    ''' </summary>
+    Private Sub SaveKeyword()
+        Try
+            Using sw As New StreamWriter(Path_Keyword_Favorite, False, enc_jis)
+                For i As Integer = 0 To lst_Favorite.Items.Count - 1
+                    sw.Write(lst_Favorite.Items(i).ToString & vbCrLf)
+                Next
+            End Using
+        Catch ex As Exception
+            Write_Error("SaveKeyword", ex.Message)
+        End Try
+    End Sub
+#End Region
+
 #Region "読込"
     Private Sub Read_Chase()
         Dim st_line As String = ""
@@ -430,7 +448,7 @@ Partial Public Class FormSearch
             ' string comparisons. For example, "01:30" with +1 gives "25:31", and "23:59" with +1
             ' gives "24:00".
             If HH <= 4 Then
-                HHMM = Right("0" & CStr(HH + 24), 2) & Mid(HHMM, 3, 3)
+                HHMM = Strings.Right("0" & CStr(HH + 24), 2) & Mid(HHMM, 3, 3)
             End If
             str_HH = Mid(HHMM, 1, 2)
             If Not IsNumeric(str_HH) Then
@@ -447,14 +465,14 @@ Partial Public Class FormSearch
             If MM >= 60 Then
                 ' Hours and minutes are padded to two digits, so every result has the same width,
                 ' which the string comparisons in ReMake_dv_Reserved rely on.
-                TimeAdd = Right("0" & CStr(HH + 1), 2) & ":" & Right("0" & CStr(MM - 60), 2)
+                TimeAdd = Strings.Right("0" & CStr(HH + 1), 2) & ":" & Strings.Right("0" & CStr(MM - 60), 2)
                 Exit Try
             End If
             If MM < 0 Then
-                TimeAdd = Right("0" & CStr(HH - 1), 2) & ":" & Right("0" & CStr(MM + 60), 2)
+                TimeAdd = Strings.Right("0" & CStr(HH - 1), 2) & ":" & Strings.Right("0" & CStr(MM + 60), 2)
                 Exit Try
             End If
-            TimeAdd = Right("0" & CStr(HH), 2) & ":" & Right("0" & CStr(MM), 2)
+            TimeAdd = Strings.Right("0" & CStr(HH), 2) & ":" & Strings.Right("0" & CStr(MM), 2)
         Catch ex As Exception
             Write_Error("TimeAdd", ex.Message)
         End Try

@@ -101,12 +101,13 @@ Public Class FormMain
             ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
             ' 入力チェック
             ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
-            If txt_StartTime.Text.Trim = "" Then
+            ' Mono's MaskedTextBox gives "  :" for an empty "90:00" field, so the ":" is left out here.
+            If txt_StartTime.Text.Replace(":", "").Trim = "" Then
                 MessageBox.Show("開始時間は必須です", "必須入力", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 txt_StartTime.Focus()
                 Exit Sub
             End If
-            If txt_EndTime.Text.Trim = "" Then
+            If txt_EndTime.Text.Replace(":", "").Trim = "" Then
                 MessageBox.Show("終了時間は必須です", "必須入力", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 txt_EndTime.Focus()
                 Exit Sub

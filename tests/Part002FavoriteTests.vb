@@ -8,14 +8,6 @@ Public Class Part002FavoriteTests
         Ui.Log("COLOR " & CType(Ui.Field(f, "txt_Color"), TextBox).Text & " " & CType(Ui.Field(f, "pnl_Color"), Panel).BackColor.ToArgb().ToString("X8"))
     End Sub
 
-    ''' <summary>
-    ''' Runs the steps after the script's turn: Mono's timer, which hands windows to scripts, does not
-    ''' tick again while a script that it called waits on a message box or dialog.
-    ''' </summary>
-    Private Shared Sub Later(f As Form, steps As MethodInvoker)
-        f.BeginInvoke(steps)
-    End Sub
-
     Private Shared Function Run(script As String, Optional monoOptions As String = "") As List(Of String)
         Return Harness.RunWith(Path.Combine(Harness.NewInstall(), "Favorite.exe"), "Part002FavoriteTests." & script, monoOptions)
     End Function
@@ -23,16 +15,14 @@ Public Class Part002FavoriteTests
     ''' <summary>Saves with empty times, then with each missing part filled in turn.</summary>
     Public Shared Sub SaveStepByStep(f As Form)
         LogResult(f)
-        Later(f, Sub()
-                     Ui.Click(f, "btn_Save")
-                     Ui.SetText(f, "txt_StartTime", "2100")
-                     Ui.Click(f, "btn_Save")
-                     Ui.SetText(f, "txt_EndTime", "2154")
-                     CType(Ui.Field(f, "rbo_Week"), RadioButton).Checked = True
-                     Ui.Click(f, "btn_Save")
-                     CType(Ui.Field(f, "chk_Week3"), CheckBox).Checked = True
-                     Ui.Click(f, "btn_Save")
-                 End Sub)
+        Ui.Click(f, "btn_Save")
+        Ui.SetText(f, "txt_StartTime", "2100")
+        Ui.Click(f, "btn_Save")
+        Ui.SetText(f, "txt_EndTime", "2154")
+        CType(Ui.Field(f, "rbo_Week"), RadioButton).Checked = True
+        Ui.Click(f, "btn_Save")
+        CType(Ui.Field(f, "chk_Week3"), CheckBox).Checked = True
+        Ui.Click(f, "btn_Save")
     End Sub
 
     <Fact>
@@ -53,14 +43,12 @@ Public Class Part002FavoriteTests
     End Sub
 
     Public Shared Sub TypeColors(f As Form)
-        Later(f, Sub()
-                     For Each typed In {"00C000", "GG0000"}
-                         Ui.SetText(f, "txt_Color", typed)
-                         Ui.Invoke(f, "txt_Color_Validated", f, EventArgs.Empty)
-                         LogColor(f)
-                     Next
-                     f.Close()
-                 End Sub)
+        For Each typed In {"00C000", "GG0000"}
+            Ui.SetText(f, "txt_Color", typed)
+            Ui.Invoke(f, "txt_Color_Validated", f, EventArgs.Empty)
+            LogColor(f)
+        Next
+        f.Close()
     End Sub
 
     <Fact>
@@ -78,11 +66,9 @@ Public Class Part002FavoriteTests
             CType(Ui.Field(dialog, "okButton"), Button).PerformClick()
             Return
         End If
-        Later(f, Sub()
-                     Ui.Click(f, "btn_Color")
-                     LogColor(f)
-                     f.Close()
-                 End Sub)
+        Ui.Click(f, "btn_Color")
+        LogColor(f)
+        f.Close()
     End Sub
 
     <Fact>

@@ -31,12 +31,17 @@ Public Class Ui
                 b.PerformClick()
             Else
                 Log("FORM " & f.GetType().Name & ": " & f.Text)
-                Try
-                    Script(f)
-                Catch ex As Exception
-                    Log("SCRIPT FAILED " & If(ex.InnerException, ex).ToString())
-                    f.Close()
-                End Try
+                ' Run outside the tick: Mono's timer doesn't tick again until its handler returns,
+                ' and the script's own message boxes must still be answered.
+                Dim form = f
+                f.BeginInvoke(New MethodInvoker(Sub()
+                                                    Try
+                                                        Script(form)
+                                                    Catch ex As Exception
+                                                        Log("SCRIPT FAILED " & If(ex.InnerException, ex).ToString())
+                                                        form.Close()
+                                                    End Try
+                                                End Sub))
             End If
         Next
     End Sub

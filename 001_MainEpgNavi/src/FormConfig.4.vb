@@ -85,9 +85,9 @@ Partial Public Class FormConfig
 
 
             For Each FilePath As String In ary
-                ' This skip works only if GetFiles returns the path in exactly the form of this
-                ' concatenation. Otherwise area_rdstyle.dat would be listed twice.
-                If FilePath <> FormMain.Path_Master_Area & "area_rdstyle.dat" Then
+                ' The file name is compared, as Mono's GetFiles puts a "/" after the folder's
+                ' trailing "\"; otherwise area_rdstyle.dat would be listed twice.
+                If Path.GetFileName(FilePath) <> "area_rdstyle.dat" Then
                     ReDim Preserve AreaFile(idx)
                     AreaFile(idx) = Path.GetFileName(FilePath)
                     cmb_AreaFile.Items.Add(ClassMain.Get_MenuName(FilePath, True))

@@ -122,10 +122,10 @@ Partial Public Class FormConfig
                     path_array = cls_Config.Plugin_GetEpg.Split(",") '一度分割
 
                     For Each str_Sprit2 As String In path_array   '複数設定されている場合に対応
-                        ' GetFiles returns the folder path as given plus the file name. This exact
-                        ' string compare therefore recognises the files already listed in the
-                        ' first pass and keeps them from being added twice.
-                        If Path_Plugin_Getepg & str_Sprit2 = str_Sprit Then
+                        ' Comparing the file names recognises the files already listed in the
+                        ' first pass and keeps them from being added twice (Mono's GetFiles puts a
+                        ' "/" after a folder given with a trailing "\").
+                        If str_Sprit2 = Path.GetFileName(str_Sprit) Then
                             flg_Exist = True '別パスで登録されていたらパス
                         End If
                     Next str_Sprit2
@@ -209,7 +209,7 @@ Partial Public Class FormConfig
                     path_array = cls_Config.Plugin_GetRec.Split(",") '一度分割
 
                     For Each str_Sprit2 As String In path_array   '複数設定されている場合に対応
-                        If Path_Plugin_Getrec & str_Sprit2 = str_Sprit Then
+                        If str_Sprit2 = Path.GetFileName(str_Sprit) Then
                             flg_Exist = True '別パスで登録されていたらパス
                         End If
                     Next str_Sprit2
@@ -292,7 +292,7 @@ Partial Public Class FormConfig
                     path_array = cls_Config.Plugin_ActEpg.Split(",") '一度分割
 
                     For Each str_Sprit2 As String In path_array   '複数設定されている場合に対応
-                        If Path_Plugin_ActEpg & str_Sprit2 = str_Sprit Then
+                        If str_Sprit2 = Path.GetFileName(str_Sprit) Then
                             flg_Exist = True '別パスで登録されていたらパス
                         End If
                     Next str_Sprit2
@@ -372,7 +372,7 @@ Partial Public Class FormConfig
                     path_array = cls_Config.Plugin_ActRec.Split(",") '一度分割
 
                     For Each str_Sprit2 As String In path_array   '複数設定されている場合に対応
-                        If Path_Plugin_ActRec & str_Sprit2 = str_Sprit Then
+                        If str_Sprit2 = Path.GetFileName(str_Sprit) Then
                             flg_Exist = True '別パスで登録されていたらパス
                         End If
                     Next str_Sprit2

@@ -594,7 +594,7 @@ Partial Public Class FormConfig
         End With
 
         If dialog.ShowDialog() = DialogResult.OK Then
-            If dgv_GenreColor.SelectedRows.Count > 0 AndAlso dgv_GenreColor.SelectedRows(0).Selected Then
+            If dgv_GenreColorSub.SelectedRows.Count > 0 AndAlso dgv_GenreColorSub.SelectedRows(0).Selected Then
                 dgv_GenreColorSub.SelectedRows(0).Cells("COLOR_SUB").Value = Get_ColorStr(dialog.Color)
             End If
         End If
@@ -650,10 +650,9 @@ Partial Public Class FormConfig
                 If selIndex >= 0 Then
 
                     For cnt = 0 To ary_ChannelList.Count - 1
-                        ' The replaced record takes fields 0 to 3 from dv_UserChannel(cnt), so
-                        ' dv_UserChannel must be in the same row order as ary_ChannelList. Commas
-                        ' typed into the name and area channel become "、", keeping them at
-                        ' positions 4 and 5 for the Split above.
+                        ' The replaced record keeps fields 0 to 3 (area and channel codes) of the
+                        ' selected entry. Commas typed into the name and area channel become "、",
+                        ' keeping them at positions 4 and 5 for the Split above.
                         If cnt = selIndex Then      '該当レコードなら
                             '変更後の内容で配列に格納
                             ary_bfrData.Add _
@@ -661,7 +660,7 @@ Partial Public Class FormConfig
                                 New ChannelList _
                                 ( _
                                     frm_ChannelEdit.txt_ChannelName.Text.Trim.Replace(",", "、"), _
-                                    (dv_UserChannel(cnt).Item("AREA_FILENAME") & "," & dv_UserChannel(cnt).Item("AREA_CODE") & "," & dv_UserChannel(cnt).Item("CHANNEL_FILENAME") & "," & dv_UserChannel(cnt).Item("CHANNEL_CODE") & "," & frm_ChannelEdit.txt_AreaChannel.Text.Trim.Replace(",", "、") & "," & frm_ChannelEdit.txt_ChannelName.Text.Trim.Replace(",", "、") & "," & frm_ChannelEdit.txt_Remocon.Text & "," & frm_ChannelEdit.txt_Url.Text.Trim) _
+                                    (String.Join(",", Chkvalue.Split(","c), 0, 4) & "," & frm_ChannelEdit.txt_AreaChannel.Text.Trim.Replace(",", "、") & "," & frm_ChannelEdit.txt_ChannelName.Text.Trim.Replace(",", "、") & "," & frm_ChannelEdit.txt_Remocon.Text & "," & frm_ChannelEdit.txt_Url.Text.Trim) _
                                 ) _
                             )
                         Else
@@ -778,14 +777,15 @@ Partial Public Class FormConfig
     End Sub
 
     ''' <summary>
-    ''' Paints each COLOR_MAIN cell's background with the colour its own text names; the text itself
-    ''' is not changed. Non-string values leave the style as it is, and an empty string gives white.
+    ''' Paints each COLOR_MAIN and COLOR_SUB cell's background with the colour its own text names;
+    ''' the text itself is not changed. Non-string values leave the style as it is, and an empty
+    ''' string gives white.
     ''' </summary>
     Private Sub dgv_GenreColor_CellFormatting _
         ( _
             ByVal sender As Object, _
             ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs _
-        ) Handles dgv_GenreColor.CellFormatting
+        ) Handles dgv_GenreColor.CellFormatting, dgv_GenreColorSub.CellFormatting
 
         Const sct As String = "dgv_GenreColor_CellFormatting"
 
@@ -793,7 +793,7 @@ Partial Public Class FormConfig
 
         Try
 
-            If DGV.Columns(e.ColumnIndex).Name = "COLOR_MAIN" Then
+            If DGV.Columns(e.ColumnIndex).Name = "COLOR_MAIN" Or DGV.Columns(e.ColumnIndex).Name = "COLOR_SUB" Then
                 If TypeOf e.Value Is String Then
                     '色を設定
                     If e.Value.ToString <> "" Then

@@ -26,6 +26,15 @@ Partial Public Class FormSearch
         End Try
 
     End Sub
+
+    ''' <summary>
+    ''' Mono's image cells cannot format DBNull (a row without a reservation mark) and draw a
+    ''' missing-image cross for Nothing; such a cell shows a blank image, as it shows nothing on .NET.
+    ''' </summary>
+    Private Sub dgr_CellFormatting(ByVal sender As Object, ByVal e As DataGridViewCellFormattingEventArgs) Handles dgr_Program.CellFormatting, dgr_Reserved.CellFormatting
+        Static blank As Image = New Bitmap(1, 1)
+        If e.Value Is DBNull.Value And e.DesiredType Is GetType(Image) Then e.Value = blank : e.FormattingApplied = True
+    End Sub
 #End Region
 
 #Region " FormSearch_Load "

@@ -548,4 +548,143 @@ Partial Public Class FormSearch
     End Sub
 #End Region
 
+#Region "追跡・お気に入り"
+    Private Sub btn_ChaseDel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_ChaseDel.Click
+        If lst_Chase.SelectedIndex < 0 Then Exit Sub
+        ary_ChaseList.RemoveAt(lst_Chase.SelectedIndex)
+        SaveChase()
+    End Sub
+
+    ''' <summary>
+    ''' Rewrites program_chase.txt from ary_ChaseList, one "CHANNEL_CODE,TITLE" a line as the
+    ''' guide's SaveChase writes it, and shows the list again.
+    ''' </summary>
+    Private Sub SaveChase()
+        Try
+            Using sw As New StreamWriter(Path_Program_Chase, False, enc_jis)
+                For Each chase As ChaseList In ary_ChaseList
+                    sw.Write(chase.Value & vbCrLf)
+                Next
+            End Using
+            Read_Chase()
+        Catch ex As Exception
+            Write_Error("SaveChase", ex.Message)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' A double-click narrows the programme list to the chase entry's channel and title, or to the
+    ''' programmes whose title, subtitle or detail holds the keyword, as the labels above say.
+    ''' </summary>
+    Private Sub lst_Chase_MouseDoubleClick(ByVal sender As Object, ByVal e As MouseEventArgs) Handles lst_Chase.MouseDoubleClick
+        If lst_Chase.SelectedIndex < 0 Then Exit Sub
+        Dim chase() As String = CType(lst_Chase.SelectedItem, ChaseList).Value.Replace("'", "''").Split(","c)
+        Narrow("CHANNEL_CODE ='" & chase(0) & "' AND TITLE ='" & chase(1) & "'")
+    End Sub
+
+    Private Sub lst_Favorite_MouseDoubleClick(ByVal sender As Object, ByVal e As MouseEventArgs) Handles lst_Favorite.MouseDoubleClick
+        If lst_Favorite.SelectedIndex < 0 Then Exit Sub
+        Dim keyword As String = StrConv(lst_Favorite.SelectedItem.ToString, VbStrConv.Wide, 1041).Replace("'", "''")
+        Narrow("TITLE LIKE '%" & keyword & "%' OR SUB_TITLE LIKE '%" & keyword & "%' OR DETAIL LIKE '%" & keyword & "%'")
+    End Sub
+
+    Private Sub Narrow(ByVal filter As String)
+        Try
+            tab_Main.SelectTab(0)
+            dv_SearchProgram.RowFilter = filter
+            dgr_Program.DataSource = dv_SearchProgram
+            lbl_DataCount.Text = dv_SearchProgram.Count.ToString & "件"
+        Catch ex As Exception
+            Write_Error("Narrow", ex.Message)
+        End Try
+    End Sub
+#End Region
+
+#Region "右クリック・ダブルクリック"
+    ''' <summary>
+    ''' A right-click selects the row under the pointer and shows its menu, built as the guide
+    ''' builds its own: the act_epg plug-ins and 番組追跡へ追加 for a programme, the act_rec
+    ''' plug-ins for a reservation.
+    ''' </summary>
+    Private Sub dgr_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles dgr_Program.MouseDown, dgr_Reserved.MouseDown
+        Try
+            Dim dgr As DataGridView = CType(sender, DataGridView)
+            Dim hit As DataGridView.HitTestInfo = dgr.HitTest(e.X, e.Y)
+            If e.Button <> MouseButtons.Right Or hit.RowIndex < 0 Or hit.ColumnIndex < 0 Then Exit Sub
+            dgr.CurrentCell = dgr(hit.ColumnIndex, hit.RowIndex)
+
+            Dim cms As ContextMenuStrip = If(dgr Is dgr_Program, cms_Program, cms_Reserved)
+            Dim dir As String = If(dgr Is dgr_Program, FormMain.Path_Plugin_ActEpg, FormMain.Path_Plugin_ActRec)
+            cms.Items.Clear()
+            For Each plugin As String In If(dgr Is dgr_Program, FormMain.cls_Config.Plugin_ActEpg, FormMain.cls_Config.Plugin_ActRec).Split(","c)
+                If File.Exists(dir & plugin) Then
+                    cms.Items.Add(New ToolStripMenuItem(Get_MenuName(dir & plugin, False), Icon.ExtractAssociatedIcon(dir & plugin).ToBitmap, AddressOf mnu_Plugin_Click, Path.GetFileNameWithoutExtension(plugin)))
+                End If
+            Next
+            If dgr Is dgr_Program Then
+                mnu_Favorite = New ToolStripMenuItem("番組追跡へ追加", Nothing, AddressOf mnu_Favorite_Click)
+                cms.Items.Add(mnu_Favorite)
+            End If
+            cms.Show(dgr, e.Location)
+        Catch ex As Exception
+            Write_Error("dgr_MouseDown", ex.Message)
+        End Try
+    End Sub
+
+    Private Sub mnu_Plugin_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Run_Plugin(If(CType(sender, ToolStripItem).Owner Is cms_Program, dgr_Program, dgr_Reserved), CType(sender, ToolStripItem).Name)
+    End Sub
+
+    ''' <summary>
+    ''' A double-click runs the plug-in the settings chose for a click on a programme or a
+    ''' reservation (cmb_ProgramClick / cmb_ReservedClick), as a double-click in the guide does.
+    ''' </summary>
+    Private Sub dgr_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles dgr_Program.DoubleClick, dgr_Reserved.DoubleClick
+        Run_Plugin(CType(sender, DataGridView), If(sender Is dgr_Program, FormMain.cls_Config.cmb_ProgramClick, FormMain.cls_Config.cmb_ReservedClick))
+    End Sub
+
+    ''' <summary>
+    ''' Starts the act_epg (programme) or act_rec (reservation) plug-in NAME for the selected row
+    ''' with the guide's arguments: FILE= ID=, and for a reservation DATE=yyMMdd (its start day)
+    ''' CHANNEL= too.
+    ''' </summary>
+    Private Sub Run_Plugin(ByVal dgr As DataGridView, ByVal name As String)
+        Try
+            If name = "" Or name = "何もしない" Or dgr.SelectedRows.Count = 0 Then Exit Sub
+            Dim row As DataRowView = CType(dgr.SelectedRows(0).DataBoundItem, DataRowView)
+            If dgr Is dgr_Program Then
+                Process.Start(FormMain.Path_Plugin_ActEpg & name & ".exe", "FILE=" & row("FILE_NAME") & " ID=" & row("ID")).Dispose()
+            Else
+                Process.Start(FormMain.Path_Plugin_ActRec & name & ".exe", "FILE=" & row("FILE_NAME") & " ID=" & row("ID") & " DATE=" & Strings.Right(row("START_DATE_Y"), 2) & row("START_DATE_M") & row("START_DATE_D") & " CHANNEL=" & row("CHANNEL_CODE")).Dispose()
+            End If
+        Catch ex As Exception
+            Write_Error("Run_Plugin", ex.Message)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Adds the selected programme's channel and title to the chase list once FormChase confirms
+    ''' it, as the guide's menu does, and rewrites program_chase.txt.
+    ''' </summary>
+    Private Sub mnu_Favorite_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Try
+            Dim row As DataRowView = CType(dgr_Program.SelectedRows(0).DataBoundItem, DataRowView)
+            Dim value As String = row("CHANNEL_CODE") & "," & row("TITLE").ToString.Replace(",", "、")
+            If frm_Chase.IsDisposed Then frm_Chase = New FormChase
+            frm_Chase.txt_Channel.Text = row("CHANNEL_NAME").ToString
+            frm_Chase.txt_Title.Text = row("TITLE").ToString
+            If frm_Chase.ShowDialog() = DialogResult.OK Then
+                For Each chase As ChaseList In ary_ChaseList
+                    If chase.Value = value Then value = ""
+                Next
+                If value <> "" Then ary_ChaseList.Add(New ChaseList(row("TITLE").ToString, value))
+                SaveChase()
+            End If
+            frm_Chase.Dispose()
+        Catch ex As Exception
+            Write_Error("mnu_Favorite_Click", ex.Message)
+        End Try
+    End Sub
+#End Region
+
 End Class

@@ -27,12 +27,13 @@ Public Class Part001ConfigSearchTests
         Return root
     End Function
 
-    ''' <summary>A plug-in plugin\KIND\Fake.exe (a script) that appends "KIND args" to args.txt.</summary>
-    Private Shared Sub FakePlugin(root As String, kind As String)
+    ''' <summary>A plug-in plugin\KIND\Fake.exe (a script) that appends its path and arguments to args.txt.</summary>
+    Private Shared Function FakePlugin(root As String, kind As String) As String
         Dim exe = Path.Combine(root, "plugin", kind, "Fake.exe")
-        File.WriteAllText(exe, "#!/bin/sh" & vbLf & "echo " & kind & " ""$@"" >> " & Path.Combine(root, "args.txt") & vbLf)
+        File.WriteAllText(exe, "#!/bin/sh" & vbLf & "echo ""$0"" ""$@"" >> " & Path.Combine(root, "args.txt") & vbLf)
         Process.Start("chmod", "+x " & exe).WaitForExit()
-    End Sub
+        Return exe
+    End Function
 
     Private Shared Function Run(root As String, script As String) As List(Of String)
         Return Harness.Run(Path.Combine(root, "EpgNavi.exe"), "Part001ConfigSearchTests." & script)
@@ -141,7 +142,7 @@ Public Class Part001ConfigSearchTests
     Public Sub Plugins_OfTheFourKindsListedDescribedOrderedConfiguredAndSaved()
         Dim root = Install()
         FakePlugin(root, "get_rec")
-        FakePlugin(root, "act_rec")
+        Dim actRec = FakePlugin(root, "act_rec")
         Dim log = Run(root, "ChoosePlugins")
         Assert.Equal({"clb_GetEpg: Get_RdStyle", "clb_ActEpg: search_google|RESERVE_IEPG", "clb_GetRec: Fake", "clb_ActRec: Fake"}, log.Where(Function(l) l.StartsWith("clb_")))
         Assert.Contains("DESCRIPTION 番組表取得プラグイン(代用品)：同梱の週間番組表 Get_RdStyle.txt から番組データを作成します。", log)
@@ -151,7 +152,7 @@ Public Class Part001ConfigSearchTests
         Assert.Contains("<Plugin_GetEpg>Get_RdStyle.exe</Plugin_GetEpg>", xml)
         Assert.Contains("<Plugin_GetRec />", xml)
         ' 設定 starts the plug-in with "config" for its own settings.
-        Assert.Equal({"act_rec config"}, Read(root, "args.txt"))
+        Assert.Equal({actRec & " config"}, Read(root, "args.txt"))
     End Sub
 
     Public Shared Sub SetOptions(f As Form)
@@ -373,8 +374,7 @@ Public Class Part001ConfigSearchTests
     Public Sub Plugins_RunFromTheRightClickMenusAndByDoubleClickWithTheGuidesArguments()
         Dim root = Install("<cmb_ProgramClick>Fake</cmb_ProgramClick><cmb_ReservedClick>Fake</cmb_ReservedClick>" &
                            "<Plugin_ActEpg>Fake.exe,search_google.exe</Plugin_ActEpg><Plugin_ActRec>Fake.exe</Plugin_ActRec>")
-        FakePlugin(root, "act_epg")
-        FakePlugin(root, "act_rec")
+        Dim actEpg = FakePlugin(root, "act_epg"), actRec = FakePlugin(root, "act_rec")
         Dim log = Run(root, "RunPlugins")
         Assert.Equal({"MENU Fake|search_google|番組追跡へ追加", "MENU Fake"}, log.Where(Function(l) l.StartsWith("MENU")))
         Dim args = Path.Combine(root, "args.txt")
@@ -382,8 +382,8 @@ Public Class Part001ConfigSearchTests
             If File.Exists(args) AndAlso Read(root, "args.txt").Length = 4 Then Exit For
             Threading.Thread.Sleep(200)
         Next
-        Dim guide = "FILE=" & Day.ToString("yyMMdd") & "_test.dat ID="
-        Dim reservation = "act_rec FILE=Get_RD.dat ID=101 DATE=" & Day.ToString("yyMMdd") & " CHANNEL=NHK1"
-        Assert.Equal({"act_epg " & guide & "1", "act_epg " & guide & "3", reservation, reservation}, Read(root, "args.txt").OrderBy(Function(l) l))
+        Dim guide = actEpg & " FILE=" & Day.ToString("yyMMdd") & "_test.dat ID="
+        Dim reservation = actRec & " FILE=Get_RD.dat ID=101 DATE=" & Day.ToString("yyMMdd") & " CHANNEL=NHK1"
+        Assert.Equal({guide & "1", guide & "3", reservation, reservation}, Read(root, "args.txt").OrderBy(Function(l) l))
     End Sub
 End Class

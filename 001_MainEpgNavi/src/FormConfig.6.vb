@@ -424,8 +424,9 @@ Partial Public Class FormConfig
                 If File.Exists(Path_Plugin_Getepg & GetEpg_Path(selIndex)) Then
                     ' Process.Start can return Nothing when no new process is started. The member
                     ' calls then throw and the Catch logs it. Close and Dispose only release this
-                    ' handle; they do not wait for or stop the plugin.
-                    With Process.Start(Path_Plugin_Getepg & GetEpg_Path(selIndex), "config")
+                    ' handle; they do not wait for or stop the plugin. GetFullPath gives Mono a path
+                    ' without "\", from which the plug-in finds its own .config.
+                    With Process.Start(Path.GetFullPath(Path_Plugin_Getepg & GetEpg_Path(selIndex)), "config")
                         .Close()
                         .Dispose()
                     End With
@@ -454,7 +455,7 @@ Partial Public Class FormConfig
 
             If selIndex >= 0 Then
                 If File.Exists(Path_Plugin_ActEpg & ActEpg_Path(selIndex)) Then
-                    With Process.Start(Path_Plugin_ActEpg & ActEpg_Path(selIndex), "config")
+                    With Process.Start(Path.GetFullPath(Path_Plugin_ActEpg & ActEpg_Path(selIndex)), "config")
                         .Close()
                         .Dispose()
                     End With
@@ -483,7 +484,7 @@ Partial Public Class FormConfig
 
             If selIndex >= 0 Then
                 If File.Exists(Path_Plugin_Getrec & GetRec_Path(selIndex)) Then
-                    With Process.Start(Path_Plugin_Getrec & GetRec_Path(selIndex), "config")
+                    With Process.Start(Path.GetFullPath(Path_Plugin_Getrec & GetRec_Path(selIndex)), "config")
                         .Close()
                         .Dispose()
                     End With
@@ -512,7 +513,7 @@ Partial Public Class FormConfig
 
             If selIndex >= 0 Then
                 If File.Exists(Path_Plugin_ActRec & ActRec_Path(selIndex)) Then
-                    With Process.Start(Path_Plugin_ActRec & ActRec_Path(selIndex), "config")
+                    With Process.Start(Path.GetFullPath(Path_Plugin_ActRec & ActRec_Path(selIndex)), "config")
                         .Close()
                         .Dispose()
                     End With

@@ -646,16 +646,17 @@ Partial Public Class FormSearch
     ''' <summary>
     ''' Starts the act_epg (programme) or act_rec (reservation) plug-in NAME for the selected row
     ''' with the guide's arguments: FILE= ID=, and for a reservation DATE=yyMMdd (its start day)
-    ''' CHANNEL= too.
+    ''' CHANNEL= too. GetFullPath gives Mono a path without "\", from which the plug-in finds its
+    ''' .config.
     ''' </summary>
     Private Sub Run_Plugin(ByVal dgr As DataGridView, ByVal name As String)
         Try
             If name = "" Or name = "何もしない" Or dgr.SelectedRows.Count = 0 Then Exit Sub
             Dim row As DataRowView = CType(dgr.SelectedRows(0).DataBoundItem, DataRowView)
             If dgr Is dgr_Program Then
-                Process.Start(FormMain.Path_Plugin_ActEpg & name & ".exe", "FILE=" & row("FILE_NAME") & " ID=" & row("ID")).Dispose()
+                Process.Start(Path.GetFullPath(FormMain.Path_Plugin_ActEpg & name & ".exe"), "FILE=" & row("FILE_NAME") & " ID=" & row("ID")).Dispose()
             Else
-                Process.Start(FormMain.Path_Plugin_ActRec & name & ".exe", "FILE=" & row("FILE_NAME") & " ID=" & row("ID") & " DATE=" & Strings.Right(row("START_DATE_Y"), 2) & row("START_DATE_M") & row("START_DATE_D") & " CHANNEL=" & row("CHANNEL_CODE")).Dispose()
+                Process.Start(Path.GetFullPath(FormMain.Path_Plugin_ActRec & name & ".exe"), "FILE=" & row("FILE_NAME") & " ID=" & row("ID") & " DATE=" & Strings.Right(row("START_DATE_Y"), 2) & row("START_DATE_M") & row("START_DATE_D") & " CHANNEL=" & row("CHANNEL_CODE")).Dispose()
             End If
         Catch ex As Exception
             Write_Error("Run_Plugin", ex.Message)

@@ -162,10 +162,12 @@ Partial Public Class FormMain
             Path_Master_Tuner = ClassMain.GetAssmblyDirecrtory() + "\master\tuner\tuner.dat"
             Path_Master_Tuner_Dir = ClassMain.GetAssmblyDirecrtory() + "\master\tuner\"
             Path_Master_Header = ClassMain.GetAssmblyDirecrtory() + "\master\header\"
-            Path_Plugin_ActEpg = ClassMain.GetAssmblyDirecrtory() + "\plugin\act_epg\"
-            Path_Plugin_ActRec = ClassMain.GetAssmblyDirecrtory() + "\plugin\act_rec\"
-            Path_Plugin_GetEpg = ClassMain.GetAssmblyDirecrtory() + "\plugin\get_epg\"
-            Path_Plugin_GetRec = ClassMain.GetAssmblyDirecrtory() + "\plugin\get_rec\"
+            ' A plug-in started by a path with "\" under Mono misses its own .exe.config, so these
+            ' take the native separator.
+            Path_Plugin_ActEpg = (ClassMain.GetAssmblyDirecrtory() + "\plugin\act_epg\").Replace("\", Path.DirectorySeparatorChar)
+            Path_Plugin_ActRec = (ClassMain.GetAssmblyDirecrtory() + "\plugin\act_rec\").Replace("\", Path.DirectorySeparatorChar)
+            Path_Plugin_GetEpg = (ClassMain.GetAssmblyDirecrtory() + "\plugin\get_epg\").Replace("\", Path.DirectorySeparatorChar)
+            Path_Plugin_GetRec = (ClassMain.GetAssmblyDirecrtory() + "\plugin\get_rec\").Replace("\", Path.DirectorySeparatorChar)
             Path_User_Channel = ClassMain.GetAssmblyDirecrtory() + "\user_channel.dat"
             Path_Config_Xml = ClassMain.GetAssmblyDirecrtory() + "\config.xml"
             Path_Keyword_History = ClassMain.GetAssmblyDirecrtory() + "\keyword_history.txt"

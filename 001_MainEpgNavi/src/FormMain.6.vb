@@ -651,6 +651,9 @@ ErrExit:
                     ToolTip1.AutomaticDelay = cls_Config.nud_ToolTipTime
                     ToolTip1.AutoPopDelay = cls_Config.nud_ToolTipDelTime
                     ToolTip1.SetToolTip(pb_Program, str_ToolTip)
+                    ' Mono's ToolTip hides on the press itself and then waits for the next
+                    ' MouseEnter, so the tip is shown once the press is handled.
+                    BeginInvoke(New MethodInvoker(Sub() ToolTip1.Show(str_ToolTip, pb_Program, e.X + 16, e.Y + 16, cls_Config.nud_ToolTipDelTime)))
                 End If
                 ' The grabbed point of the grid; a drag keeps it under the cursor.
                 Flag_MouseDown = True

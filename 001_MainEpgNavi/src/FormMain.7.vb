@@ -148,6 +148,8 @@ Partial Public Class FormMain
                     ToolTip1.AutomaticDelay = cls_Config.nud_ToolTipTime
                     ToolTip1.AutoPopDelay = cls_Config.nud_ToolTipDelTime
                     ToolTip1.SetToolTip(cntr_obj, str_ToolTip)
+                    ' Mono's ToolTip hides on the press itself, so the tip is shown once it is handled.
+                    BeginInvoke(New MethodInvoker(Sub() ToolTip1.Show(str_ToolTip, cntr_obj, e.X + 16, e.Y + 16, cls_Config.nud_ToolTipDelTime)))
                 Else
                     ToolTip1.SetToolTip(cntr_obj, "")
                 End If

@@ -285,7 +285,9 @@ Partial Public Class FormMain
                 ' The key is the file name without extension and the value is the full path; the
                 ' first file wins for a key.
                 If hash_Icon(Path.GetFileNameWithoutExtension(sTarget)) Is Nothing Then
-                    hash_Icon.Add(Path.GetFileNameWithoutExtension(sTarget), sTarget)
+                    ' GDI+ opens the file itself, without Mono's "\" path mapping, so the separators
+                    ' are made native.
+                    hash_Icon.Add(Path.GetFileNameWithoutExtension(sTarget), sTarget.Replace("\", Path.DirectorySeparatorChar))
                 End If
             Next
         Catch ex As Exception

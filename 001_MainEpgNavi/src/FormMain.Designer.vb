@@ -159,7 +159,8 @@ Partial Class FormMain
         '
         'MenuStrip1
         '
-        Me.MenuStrip1.BackColor = System.Drawing.Color.Transparent
+        ' Mono's system renderer paints a transparent menu bar black.
+        Me.MenuStrip1.BackColor = System.Drawing.SystemColors.Control
         Me.MenuStrip1.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Center
         Me.MenuStrip1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.MenuStrip1.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!)

@@ -506,10 +506,6 @@ Partial Public Class FormMain
                     ' past m_TabPageCount stay in it.
                     ReDim Preserve tbp_TabPage(m_TabPageCount)
                     tbp_TabPage(m_TabPageCount) = New TabPage
-                    ' The tab name is the yyMMdd key. InitConfig copies it into Current_Date, and
-                    ' it is used to select the same tab again. Mono selects the first page added,
-                    ' and tab_Main_SelectedIndexChanged reads its name, so it is named first.
-                    tbp_TabPage(m_TabPageCount).Name = TargetDay
                     tab_Main.Controls.Add(Me.tbp_TabPage(m_TabPageCount))
                     tbp_TabPage(m_TabPageCount).BackColor = System.Drawing.SystemColors.Window
                     '最初のタブページのみPanelMainをセット(ボタンセット)
@@ -517,6 +513,9 @@ Partial Public Class FormMain
                     tbp_TabPage(m_TabPageCount).ForeColor = System.Drawing.SystemColors.ControlText
                     tbp_TabPage(m_TabPageCount).Location = New System.Drawing.Point(4, 24)
                     tbp_TabPage(m_TabPageCount).Margin = New System.Windows.Forms.Padding(1)
+                    ' The tab name is the yyMMdd key. InitConfig copies it into Current_Date, and
+                    ' it is used to select the same tab again.
+                    tbp_TabPage(m_TabPageCount).Name = TargetDay
                     tbp_TabPage(m_TabPageCount).Padding = New System.Windows.Forms.Padding(1)
                     tbp_TabPage(m_TabPageCount).Size = New System.Drawing.Size(784, 471)
                     tbp_TabPage(m_TabPageCount).TabIndex = 0
@@ -594,10 +593,6 @@ Partial Public Class FormMain
             For IndexCounter = 0 To dv_UserChannel.Count - 1
                 ReDim Preserve tbp_TabPage(m_TabPageCount)
                 tbp_TabPage(m_TabPageCount) = New TabPage
-                ' In channel view the tab name is the channel code, so a selection is restored
-                ' only when the same channel still exists. Named before it is added, as in
-                ' Create_Tab.
-                tbp_TabPage(m_TabPageCount).Name = CStr(dv_UserChannel(IndexCounter).Row("CHANNEL_CODE"))
                 tab_Main.Controls.Add(Me.tbp_TabPage(m_TabPageCount))
                 tbp_TabPage(m_TabPageCount).BackColor = System.Drawing.SystemColors.Window
                 '最初のタブページのみPanelMainをセット(ボタンセット)
@@ -607,6 +602,9 @@ Partial Public Class FormMain
                 tbp_TabPage(m_TabPageCount).ForeColor = System.Drawing.SystemColors.ControlText
                 tbp_TabPage(m_TabPageCount).Location = New System.Drawing.Point(4, 24)
                 tbp_TabPage(m_TabPageCount).Margin = New System.Windows.Forms.Padding(1)
+                ' In channel view the tab name is the channel code, so a selection is restored
+                ' only when the same channel still exists.
+                tbp_TabPage(m_TabPageCount).Name = CStr(dv_UserChannel(IndexCounter).Row("CHANNEL_CODE"))
                 tbp_TabPage(m_TabPageCount).Padding = New System.Windows.Forms.Padding(1)
                 tbp_TabPage(m_TabPageCount).Size = New System.Drawing.Size(784, 471)
                 tbp_TabPage(m_TabPageCount).TabIndex = 0

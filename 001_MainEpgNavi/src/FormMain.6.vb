@@ -44,8 +44,10 @@ Partial Public Class FormMain
             ' Changing tabs ends any search, so its hits are dropped.
             ary_SearchHitID.Clear()
             Search_Mode = False
+            ' Mono also selects a page as it is added, before Create_Tab names it; that page is
+            ' left to the caller, which draws once the tabs are built.
             If Week_Mode = True Then
-                If tab_Main.SelectedIndex >= 0 Then
+                If tab_Main.SelectedIndex >= 0 AndAlso tbp_TabPage(tab_Main.SelectedIndex).Name <> "" Then
                     ' In week mode the tab name is a channel code, otherwise it is a date as
                     ' yyMMdd. A redraw happens only when the value changes.
                     If Current_Channel <> tbp_TabPage(tab_Main.SelectedIndex).Name Then
@@ -54,7 +56,7 @@ Partial Public Class FormMain
                     End If
                 End If
             Else
-                If tab_Main.SelectedIndex >= 0 Then
+                If tab_Main.SelectedIndex >= 0 AndAlso tbp_TabPage(tab_Main.SelectedIndex).Name <> "" Then
                     If Current_Date <> tbp_TabPage(tab_Main.SelectedIndex).Name Then
                         Current_Date = tbp_TabPage(tab_Main.SelectedIndex).Name
                         ReDraw_Program()
@@ -651,9 +653,6 @@ ErrExit:
                     ToolTip1.AutomaticDelay = cls_Config.nud_ToolTipTime
                     ToolTip1.AutoPopDelay = cls_Config.nud_ToolTipDelTime
                     ToolTip1.SetToolTip(pb_Program, str_ToolTip)
-                    ' Mono's ToolTip hides on the press itself and then waits for the next
-                    ' MouseEnter, so the tip is shown once the press is handled.
-                    BeginInvoke(New MethodInvoker(Sub() ToolTip1.Show(str_ToolTip, pb_Program, e.X + 16, e.Y + 16, cls_Config.nud_ToolTipDelTime)))
                 End If
                 ' The grabbed point of the grid; a drag keeps it under the cursor.
                 Flag_MouseDown = True
@@ -697,6 +696,12 @@ ErrExit:
         Try
 
             Flag_MouseDown = False
+
+            ' Mono's ToolTip hides on a press and waits for the next MouseEnter, so a click that
+            ' was no drag shows the selected programme's tip here.
+            If e.Button = MouseButtons.Left And Move_Count = 0 And cls_Config.chk_ToolTip = True Then
+                ToolTip1.Show(str_ToolTip, pb_Program, e.X + 16, e.Y + 16, cls_Config.nud_ToolTipDelTime)
+            End If
 
             ' A drag of 10 moves or more glides on (Timer_Scroll_Tick), slowing down each tick.
             If cls_Config.chk_Scroll = True And cls_Config.chk_ScrollInertia = True And Move_Count >= 10 Then

@@ -30,19 +30,17 @@ Partial Public Class FormMain
     ' channel); double-clicking again goes back to the day view.
     Private Sub pb_ColumnHeader_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim ColumnCount As Integer
-        Dim ChannelCode As String
         Try
             If Week_Mode = True Then
                 Week_Mode = False
                 Create_Tab()
                 ColumnCount = dv_UserChannel.Count
             Else
-                ' The double-click comes with the mouse position, as MouseDown's does. Selecting
-                ' the channel's tab sets Current_Channel.
-                ChannelCode = dv_UserChannel.Item(CType(e, MouseEventArgs).X \ Channel_Width).Row.Item("CHANNEL_CODE")
+                ' The double-click comes with the mouse position, as MouseDown's does.
+                Current_Channel = dv_UserChannel.Item(CType(e, MouseEventArgs).X \ Channel_Width).Row.Item("CHANNEL_CODE")
                 Week_Mode = True
                 Create_ChannelTab()
-                tab_Main.SelectTab(ChannelCode)
+                tab_Main.SelectTab(Current_Channel)
                 ColumnCount = cls_Config.cmb_GetEpgDays
             End If
             pnl_ProgramMain.Controls.Clear()

@@ -26,6 +26,15 @@ Partial Public Class FormSearch
         End Try
 
     End Sub
+
+    ' Mono paints an image cell holding DBNull (a row with no RESERVED_ICON) by converting it to
+    ' an image, which throws and ends the program; such a cell shows nothing.
+    Private Sub dgr_CellFormatting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles dgr_Program.CellFormatting, dgr_Reserved.CellFormatting
+        If e.Value Is DBNull.Value AndAlso e.DesiredType Is GetType(Image) Then
+            e.Value = Nothing
+            e.FormattingApplied = True
+        End If
+    End Sub
 #End Region
 
 #Region " FormSearch_Load "

@@ -138,11 +138,16 @@ Public Class KryptonForm
     Public Property PaletteMode As PaletteMode
 End Class
 
+''' <summary>A panel that can take the focus (001 acts on keys only while its grid panel has it).</summary>
 Public Class KryptonPanel
     Inherits Panel
     Implements ISupportInitialize
     Public Property PanelBackStyle As PaletteBackStyle
     Public ReadOnly Property StateNormal As New PaletteState
+
+    Public Sub New()
+        SetStyle(ControlStyles.Selectable, True)
+    End Sub
 
     Public Sub BeginInit() Implements ISupportInitialize.BeginInit
     End Sub

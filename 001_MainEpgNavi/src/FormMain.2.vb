@@ -173,6 +173,10 @@ Partial Public Class FormMain
             Path_Keyword_History = ClassMain.GetAssmblyDirecrtory() + "\keyword_history.txt"
             Path_Keyword_Favorite = ClassMain.GetAssmblyDirecrtory() + "\keyword_favorite.txt"
             Path_Program_Chase = ClassMain.GetAssmblyDirecrtory() + "\program_chase.txt"
+            ' The folders that the guide, the settings and the plug-ins read are made when missing.
+            For Each dir As String In New String() {Path_Data_Epg, Path_Data_Rec, Path_Master_Area, Path_Master_Channel, Path_Master_Icon, Path_Plugin_ActEpg, Path_Plugin_ActRec, Path_Plugin_GetEpg, Path_Plugin_GetRec}
+                ClassMain.Check_DirectoryExists(dir, True)
+            Next
             '
             ' タブを自作するための設定
             '

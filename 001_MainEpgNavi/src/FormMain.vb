@@ -126,7 +126,7 @@ Partial Public Class FormMain
     Dim pb_CurrentReserved As System.Windows.Forms.PictureBox
 
     ' ****** Config ****
-    Dim FormLoad_Flag As Boolean
+    Dim FormLoad_Flag As Boolean = True
     Dim cfg_TimeFont As String
     Dim cfg_TimeFontSize As Integer
     Dim cfg_TimeFontBold As Boolean

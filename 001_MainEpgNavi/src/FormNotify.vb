@@ -32,8 +32,8 @@ Public Class FormNotify
 
         ' 領域の生成
         Dim ao As Region = New Region(pa)
+        ' Mono paints through the form's Region object itself, so it stays undisposed.
         Region = ao
-        ao.Dispose()
 
         ' 最前面に表示
         TopMost = True

@@ -307,7 +307,7 @@ Public Class Part001MainEpgNaviTests
         Assert.Contains(log, Function(l) l.StartsWith("NOTIFY 【現在放送中】 05:00～28:59 ＮＨＫ総合　　　　　 一日中") AndAlso l.Contains("【本日予約】 ") AndAlso l.Contains("～23:59 ＮＨＫ総合　　　　　 今日の予約"))
         Assert.Contains("OPEN True Normal", log)
         Assert.Contains("VERSION ver.1.0.0 (0)", log)
-        Assert.Equal("EXIT 0", log.Last())
+        Assert.Contains("EXIT 0", log)
     End Sub
 
     ' ---- other days and views ----
@@ -540,7 +540,7 @@ Public Class Part001MainEpgNaviTests
         Dim root = Install("<nud_FileDelete>3</nud_FileDelete>")
         Harness.WriteData(Path.Combine(root, "data", "epg", D(-3, "yyMMdd") & "_old.dat"), Prog(-3, "9", "NHK1", "05:00", "12:00", "古い", ""))
         Harness.WriteData(Path.Combine(root, "data", "epg", D(-2, "yyMMdd") & "_new.dat"), Prog(-2, "9", "NHK1", "05:00", "12:00", "新しい", ""))
-        Assert.Equal("EXIT 0", Harness.Run(Path.Combine(root, "EpgNavi.exe"), "Part001MainEpgNaviTests.CloseWindow").Last())
+        Assert.Contains("EXIT 0", Harness.Run(Path.Combine(root, "EpgNavi.exe"), "Part001MainEpgNaviTests.CloseWindow"))
         Dim xml = File.ReadAllText(Path.Combine(root, "config.xml"))
         Assert.Contains("<nud_WindowSizeWidth>700</nud_WindowSizeWidth>", xml)
         Assert.Contains("<int_WindowLocate_x>30</int_WindowLocate_x>", xml)

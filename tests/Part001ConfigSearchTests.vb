@@ -9,9 +9,6 @@ Public Class Part001ConfigSearchTests
     ''' <summary>Two channels, three programmes, one reservation, one chase entry, one favourite.</summary>
     Private Shared Function Install(Optional config As String = "") As String
         Dim root = Harness.NewInstall()
-        ' The settings list all four plug-in folders; these two come with parts that may not be built.
-        Directory.CreateDirectory(Path.Combine(root, "plugin", "get_rec"))
-        Directory.CreateDirectory(Path.Combine(root, "plugin", "act_rec"))
         If config IsNot Nothing Then File.WriteAllText(Path.Combine(root, "config.xml"), "<?xml version=""1.0""?><ClassConfig>" & config & "</ClassConfig>")
         Harness.WriteData(Path.Combine(root, "user_channel.dat"),
             "0,area_rdstyle.dat,13,channel_rdstyle.dat,NHK1,011,ＮＨＫ総合,1,",
@@ -30,6 +27,7 @@ Public Class Part001ConfigSearchTests
     ''' <summary>A plug-in plugin\KIND\Fake.exe (a script) that appends its path and arguments to args.txt.</summary>
     Private Shared Function FakePlugin(root As String, kind As String) As String
         Dim exe = Path.Combine(root, "plugin", kind, "Fake.exe")
+        Directory.CreateDirectory(Path.GetDirectoryName(exe))
         File.WriteAllText(exe, "#!/bin/sh" & vbLf & "echo ""$0"" ""$@"" >> " & Path.Combine(root, "args.txt") & vbLf)
         Process.Start("chmod", "+x " & exe).WaitForExit()
         Return exe

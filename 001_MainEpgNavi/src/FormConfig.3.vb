@@ -29,10 +29,12 @@ Partial Public Class FormConfig
             FormMain.Path_User_Channel = ClassMain.GetAssmblyDirecrtory() & "\user_channel.dat"
             Path_Master_Genre_Main = ClassMain.GetAssmblyDirecrtory() & "\master\genre\genre_main.dat"
             Path_Master_Genre_Sub = ClassMain.GetAssmblyDirecrtory() & "\master\genre\genre_sub.dat"
-            Path_Plugin_ActEpg = ClassMain.GetAssmblyDirecrtory() & "\plugin\act_epg\"
-            Path_Plugin_ActRec = ClassMain.GetAssmblyDirecrtory() & "\plugin\act_rec\"
-            Path_Plugin_Getepg = ClassMain.GetAssmblyDirecrtory() & "\plugin\get_epg\"
-            Path_Plugin_Getrec = ClassMain.GetAssmblyDirecrtory() & "\plugin\get_rec\"
+            ' A plug-in started by a path with "\" under Mono misses its own .exe.config, so these
+            ' take the native separator, as the guide's do.
+            Path_Plugin_ActEpg = (ClassMain.GetAssmblyDirecrtory() & "\plugin\act_epg\").Replace("\", Path.DirectorySeparatorChar)
+            Path_Plugin_ActRec = (ClassMain.GetAssmblyDirecrtory() & "\plugin\act_rec\").Replace("\", Path.DirectorySeparatorChar)
+            Path_Plugin_Getepg = (ClassMain.GetAssmblyDirecrtory() & "\plugin\get_epg\").Replace("\", Path.DirectorySeparatorChar)
+            Path_Plugin_Getrec = (ClassMain.GetAssmblyDirecrtory() & "\plugin\get_rec\").Replace("\", Path.DirectorySeparatorChar)
 
             'マスタ読み込み
             dv_UserChannel = ClassMain.Read_dv_UserChannel(FormMain.Path_User_Channel)

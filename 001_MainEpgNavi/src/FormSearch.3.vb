@@ -27,13 +27,15 @@ Partial Public Class FormSearch
 
     End Sub
 
-    ''' <summary>
-    ''' Mono's image cells cannot format DBNull (a row without a reservation mark) and draw a
-    ''' missing-image cross for Nothing; such a cell shows a blank image, as it shows nothing on .NET.
-    ''' </summary>
-    Private Sub dgr_CellFormatting(ByVal sender As Object, ByVal e As DataGridViewCellFormattingEventArgs) Handles dgr_Program.CellFormatting, dgr_Reserved.CellFormatting
+    ' Mono paints an image cell holding DBNull (a row with no RESERVED_ICON) by converting it to
+    ' an image, which throws and ends the program, and draws a missing-image cross for Nothing;
+    ' such a cell shows a blank image.
+    Private Sub dgr_CellFormatting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles dgr_Program.CellFormatting, dgr_Reserved.CellFormatting
         Static blank As Image = New Bitmap(1, 1)
-        If e.Value Is DBNull.Value And e.DesiredType Is GetType(Image) Then e.Value = blank : e.FormattingApplied = True
+        If e.Value Is DBNull.Value AndAlso e.DesiredType Is GetType(Image) Then
+            e.Value = blank
+            e.FormattingApplied = True
+        End If
     End Sub
 #End Region
 

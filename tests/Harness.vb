@@ -69,4 +69,46 @@ Public Class Harness
     Private Shared Function Quote(s As String) As String
         Return """" & s.Replace("""", "\""") & """"
     End Function
+
+    ''' <summary>
+    ''' The recorder stand-in (out/stubs/RecorderStandIn.exe) on 127.0.0.1 at a free Port, seeded with
+    ''' reservation lines "ID,STATE,TITLE,TUNER,CHANNEL,DATE,START,END[,DETAIL]"; Dispose stops it.
+    ''' Lines("list") and Lines("keys") read its state (/standin/list, /standin/keys).
+    ''' </summary>
+    Public Class Recorder
+        Implements IDisposable
+        Public ReadOnly Port As Integer
+        Private ReadOnly Proc As Process
+
+        Public Sub New(ParamArray seed As String())
+            Dim free As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+            free.Start()
+            Port = CType(free.LocalEndpoint, Net.IPEndPoint).Port
+            free.Stop()
+            Dim seedFile = Path.Combine(Path.GetTempPath(), "epgnavi-seed-" & Port & ".txt")
+            WriteData(seedFile, seed)
+            Proc = Process.Start(New ProcessStartInfo("mono", Quote(Path.Combine(OutDir, "stubs", "RecorderStandIn.exe")) & " 127.0.0.1 " & Port & " " & Quote(seedFile)) With {
+                .UseShellExecute = False, .RedirectStandardOutput = True})
+            Proc.BeginOutputReadLine()
+            For i = 1 To 100
+                Try
+                    Lines("list")
+                    Exit For
+                Catch ex As Net.WebException
+                    Threading.Thread.Sleep(100)
+                End Try
+            Next
+        End Sub
+
+        Public Function Lines(page As String) As String()
+            Using w As New Net.WebClient With {.Encoding = Enc}
+                Return w.DownloadString("http://127.0.0.1:" & Port & "/standin/" & page).Split({vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
+            End Using
+        End Function
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Proc.Kill()
+            Proc.WaitForExit()
+        End Sub
+    End Class
 End Class

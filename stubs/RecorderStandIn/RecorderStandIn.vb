@@ -1,7 +1,8 @@
 ' RecorderStandIn: stands in for the hard-disk recorder's web pages (a device that isn't here), so
 ' that the plug-ins can be run and tested. It is not the recorder: it serves the model 1 ("Ver2",
 ' root /reserve) pages as the plug-ins' code requests and parses them, in cp932 with CRLF lines,
-' closing each connection after its reply, and keeps its reservations in memory.
+' closing each connection after its reply, and keeps its reservations in memory. Its recorder pages
+' ask for a login (Basic; any user and password are let in), as the plug-ins' probes expect.
 '
 ' Start:  mono RecorderStandIn.exe IP PORT [SEED]     e.g. mono out/stubs/RecorderStandIn.exe 127.0.0.1 18080
 ' SEED is a cp932 text file, one reservation a line:  ID,STATE,TITLE,TUNER,CHANNEL,DATE,START,END[,DETAIL]
@@ -93,11 +94,20 @@ Public Module StandIn
                 Loop
                 Console.WriteLine(lines(0))
                 Dim status = "200 OK"
-                Dim page = Enc.GetBytes(Answer(request(1), Enc.GetString(body, 0, got), status))
+                Dim content As Byte()
+                ' Like the recorder, its pages need a login (any user and password do): a request
+                ' without one, such as the plug-ins' probe for the challenge, changes nothing.
+                If lines.Any(Function(h) h.StartsWith("Authorization:", StringComparison.OrdinalIgnoreCase)) OrElse
+                    request(1).StartsWith("/standin/") OrElse request(1).StartsWith("/@@@@@@") Then
+                    content = Enc.GetBytes(Answer(request(1), Enc.GetString(body, 0, got), status))
+                Else
+                    status = "401 Unauthorized" & vbCrLf & "WWW-Authenticate: Basic realm=""RD"""
+                    content = Enc.GetBytes(Page("401 Unauthorized"))
+                End If
                 Dim reply = Encoding.ASCII.GetBytes("HTTP/1.1 " & status & vbCrLf & "Content-Type: text/html; charset=Shift_JIS" & vbCrLf &
-                    "Content-Length: " & page.Length & vbCrLf & "Connection: close" & vbCrLf & vbCrLf)
+                    "Content-Length: " & content.Length & vbCrLf & "Connection: close" & vbCrLf & vbCrLf)
                 stream.Write(reply, 0, reply.Length)
-                stream.Write(page, 0, page.Length)
+                stream.Write(content, 0, content.Length)
             End Using
         Catch ex As Exception
             Console.WriteLine("error: " & ex.Message)

@@ -178,19 +178,14 @@ Public Class ClassMain
                         ' Number of CH+ presses, equal to the program day minus the base day. Zero
                         ' or a negative value sends none.
                         Dim c0_Limit As Integer = 0 'CH+ のクリック可能回数
-                        If c0_Limit > 7 Then c0_Limit = 7
                         Dim c4_Limit As Integer = 0 '放送日 の１クリックで動く時間
 
                         ' Now.Hour runs from 0 to 23, so case 24 never matches. Hour 0 matches no
                         ' case, which leaves both counts at 0, so no CH+ or date keys are sent.
                         Select Case Now.Hour
                             Case 22, 23, 24
-                                ' The Y, M and D strings are joined and read as one eight-digit
-                                ' number, and the base day in yyyyMMdd form is subtracted. The
-                                ' result is a day count only when M and D are two digits and both
-                                ' days fall in the same month; e.g. day 15 minus day 13 gives 2.
                                 ' From 22:00 the base day is tomorrow.
-                                c0_Limit = CInt(dv_Program.Item(0).Row("DATA_DATE_Y") & dv_Program.Item(0).Row("DATA_DATE_M") & dv_Program.Item(0).Row("DATA_DATE_D")) - CInt(Format(Now.AddDays(1), "yyyyMMdd"))
+                                c0_Limit = DateDiff(DateInterval.Day, Now.AddDays(1).Date, DateSerial(dv_Program.Item(0).Row("DATA_DATE_Y"), dv_Program.Item(0).Row("DATA_DATE_M"), dv_Program.Item(0).Row("DATA_DATE_D")))
                                 ' Start-hour bands are 01-04, 05-09, 10-13, 14-17, 18-21 and
                                 ' 22-24. In every block below, c4_Limit is the program's band
                                 ' index minus the current hour's band index minus one, with 22-23
@@ -212,7 +207,7 @@ Public Class ClassMain
                                         c4_Limit = 5
                                 End Select
                             Case 1, 2, 3, 4
-                                c0_Limit = CInt(dv_Program.Item(0).Row("DATA_DATE_Y") & dv_Program.Item(0).Row("DATA_DATE_M") & dv_Program.Item(0).Row("DATA_DATE_D")) - CInt(Format(Now.AddDays(0), "yyyyMMdd"))
+                                c0_Limit = DateDiff(DateInterval.Day, Now.AddDays(0).Date, DateSerial(dv_Program.Item(0).Row("DATA_DATE_Y"), dv_Program.Item(0).Row("DATA_DATE_M"), dv_Program.Item(0).Row("DATA_DATE_D")))
                                 Select Case Mid(dv_Program.Item(0).Row("START_TIME"), 1, 2)
                                     Case "01", "02", "03", "04"         '---------
                                         c4_Limit = -1
@@ -228,7 +223,7 @@ Public Class ClassMain
                                         c4_Limit = 4
                                 End Select
                             Case 5, 6, 7, 8, 9
-                                c0_Limit = CInt(dv_Program.Item(0).Row("DATA_DATE_Y") & dv_Program.Item(0).Row("DATA_DATE_M") & dv_Program.Item(0).Row("DATA_DATE_D")) - CInt(Format(Now.AddDays(0), "yyyyMMdd"))
+                                c0_Limit = DateDiff(DateInterval.Day, Now.AddDays(0).Date, DateSerial(dv_Program.Item(0).Row("DATA_DATE_Y"), dv_Program.Item(0).Row("DATA_DATE_M"), dv_Program.Item(0).Row("DATA_DATE_D")))
                                 Select Case Mid(dv_Program.Item(0).Row("START_TIME"), 1, 2)
                                     Case "01", "02", "03", "04"         '---------
                                         c4_Limit = -2
@@ -244,7 +239,7 @@ Public Class ClassMain
                                         c4_Limit = 3
                                 End Select
                             Case 10, 11, 12, 13
-                                c0_Limit = CInt(dv_Program.Item(0).Row("DATA_DATE_Y") & dv_Program.Item(0).Row("DATA_DATE_M") & dv_Program.Item(0).Row("DATA_DATE_D")) - CInt(Format(Now.AddDays(0), "yyyyMMdd"))
+                                c0_Limit = DateDiff(DateInterval.Day, Now.AddDays(0).Date, DateSerial(dv_Program.Item(0).Row("DATA_DATE_Y"), dv_Program.Item(0).Row("DATA_DATE_M"), dv_Program.Item(0).Row("DATA_DATE_D")))
                                 Select Case Mid(dv_Program.Item(0).Row("START_TIME"), 1, 2)
                                     Case "01", "02", "03", "04"         '---------
                                         c4_Limit = -3
@@ -260,7 +255,7 @@ Public Class ClassMain
                                         c4_Limit = 2
                                 End Select
                             Case 14, 15, 16, 17
-                                c0_Limit = CInt(dv_Program.Item(0).Row("DATA_DATE_Y") & dv_Program.Item(0).Row("DATA_DATE_M") & dv_Program.Item(0).Row("DATA_DATE_D")) - CInt(Format(Now.AddDays(0), "yyyyMMdd"))
+                                c0_Limit = DateDiff(DateInterval.Day, Now.AddDays(0).Date, DateSerial(dv_Program.Item(0).Row("DATA_DATE_Y"), dv_Program.Item(0).Row("DATA_DATE_M"), dv_Program.Item(0).Row("DATA_DATE_D")))
                                 Select Case Mid(dv_Program.Item(0).Row("START_TIME"), 1, 2)
                                     Case "01", "02", "03", "04"         '---------
                                         c4_Limit = -4
@@ -276,7 +271,7 @@ Public Class ClassMain
                                         c4_Limit = 1
                                 End Select
                             Case 18, 19, 20, 21
-                                c0_Limit = CInt(dv_Program.Item(0).Row("DATA_DATE_Y") & dv_Program.Item(0).Row("DATA_DATE_M") & dv_Program.Item(0).Row("DATA_DATE_D")) - CInt(Format(Now.AddDays(0), "yyyyMMdd"))
+                                c0_Limit = DateDiff(DateInterval.Day, Now.AddDays(0).Date, DateSerial(dv_Program.Item(0).Row("DATA_DATE_Y"), dv_Program.Item(0).Row("DATA_DATE_M"), dv_Program.Item(0).Row("DATA_DATE_D")))
                                 Select Case Mid(dv_Program.Item(0).Row("START_TIME"), 1, 2)
                                     Case "01", "02", "03", "04"         '---------
                                         c4_Limit = -5
@@ -294,6 +289,7 @@ Public Class ClassMain
 
                         End Select
 
+                        If c0_Limit > 7 Then c0_Limit = 7
 
                         If c0_Limit > 0 Then
                             For c0_cnt As Integer = 1 To c0_Limit

@@ -12,6 +12,7 @@ Friend Class ClassMain
     Private Shared _mutex As System.Threading.Mutex
 
     Private Shared FileName As String = ""
+    Private Shared [File] As IO.File
 
     'Epg,User_Channel,Reserve_Rdのデータ(Graph作成時)
     Private Shared dv_Program As DataView = Nothing

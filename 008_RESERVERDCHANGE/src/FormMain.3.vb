@@ -14,7 +14,7 @@ Partial Public Class FormMain
 
             ' The invariant culture makes the "/" in the yyyy/MM/dd format at 247 come out as
             ' a literal slash, whatever the user's regional settings are.
-            Application.CurrentCulture = Globalization.CultureInfo.InvariantCulture
+            Application.CurrentCulture = System.Globalization.CultureInfo.InvariantCulture
             Dim g As Drawing.Graphics = Drawing.Graphics.FromHwnd(Me.Handle)
             ' This is the ratio to the 96-DPI baseline, so 144 DPI gives 1.5.
             Me.DPI = g.DpiY / 96.0F

@@ -492,6 +492,7 @@ Plate_Finish:
         Dim F As FormConfig = New FormConfig
         ' For an executable "RD.exe" this gives "<assembly dir>\RD.config".
         FileName = GetAssmblyDirecrtory() & "\" & System.IO.Path.GetFileNameWithoutExtension(Application.ExecutablePath) & ".config"
+        ConfigFileName = FileName
         Dim Result As Boolean = False
         Try
 

@@ -111,8 +111,8 @@ Friend Class ClassMain
             Path_Data_Epg = Get_UpDir_Path(GetAssmblyDirecrtory()) & "\data\epg\"
             Path_Data_Rec = Get_UpDir_Path(GetAssmblyDirecrtory()) & "\data\rec\" & cmd_FileName
             ' The ".dat" text is removed wherever it occurs, not only at the end. For example,
-            ' FILE=abc.dat gives PLUGIN\GET_REC\abc.config.
-            Path_Config = Get_UpDir_Path(GetAssmblyDirecrtory()) & "\PLUGIN\GET_REC\" & cmd_FileName.Replace(".dat", "") & ".config"
+            ' FILE=abc.dat gives plugin\get_rec\abc.config.
+            Path_Config = Get_UpDir_Path(GetAssmblyDirecrtory()) & "\plugin\get_rec\" & cmd_FileName.Replace(".dat", "") & ".config"
 
             ' With no reservation settings file, the program ends without any message.
             If System.IO.File.Exists(Path_Config) = False Then Exit Sub

@@ -305,14 +305,13 @@ Partial Public Class FormMain
             s_Time = ""
             e_Time = ""
 
-            ' Assumes the grid has a current cell when the dialog returns OK. Columns 4 to 9 are
-            ' read as year, month, day, start, end and title.
-            s_Time = fm.dgv_TimeTable.Item(7, fm.dgv_TimeTable.CurrentCell.RowIndex).Value.ToString
-            e_Time = fm.dgv_TimeTable.Item(8, fm.dgv_TimeTable.CurrentCell.RowIndex).Value.ToString
+            ' Assumes the grid has a current cell when the dialog returns OK. Columns are read by name.
+            s_Time = fm.dgv_TimeTable.Item("clm_StartTime", fm.dgv_TimeTable.CurrentCell.RowIndex).Value.ToString
+            e_Time = fm.dgv_TimeTable.Item("clm_EndTime", fm.dgv_TimeTable.CurrentCell.RowIndex).Value.ToString
 
-            s_year = fm.dgv_TimeTable.Item(4, fm.dgv_TimeTable.CurrentCell.RowIndex).Value.ToString
-            s_month = fm.dgv_TimeTable.Item(5, fm.dgv_TimeTable.CurrentCell.RowIndex).Value.ToString
-            s_day = fm.dgv_TimeTable.Item(6, fm.dgv_TimeTable.CurrentCell.RowIndex).Value.ToString
+            s_year = fm.dgv_TimeTable.Item("DATA_DATE_Y", fm.dgv_TimeTable.CurrentCell.RowIndex).Value.ToString
+            s_month = fm.dgv_TimeTable.Item("DATA_DATE_M", fm.dgv_TimeTable.CurrentCell.RowIndex).Value.ToString
+            s_day = fm.dgv_TimeTable.Item("DATA_DATE_D", fm.dgv_TimeTable.CurrentCell.RowIndex).Value.ToString
 
             ' m holds the end time's hour, not minutes. Both times are expected as "HH:mm".
             h = CInt(Mid(s_Time, 1, 2))
@@ -355,7 +354,7 @@ Partial Public Class FormMain
             ' The title is copied only when the dialog's checkbox is ticked; otherwise txt_Title
             ' keeps its text.
             If fm.chk_Title.Checked = True Then
-                txt_Title.Text = fm.dgv_TimeTable.Item(9, fm.dgv_TimeTable.CurrentCell.RowIndex).Value.ToString
+                txt_Title.Text = fm.dgv_TimeTable.Item("clm_Title", fm.dgv_TimeTable.CurrentCell.RowIndex).Value.ToString
             Else
 
             End If

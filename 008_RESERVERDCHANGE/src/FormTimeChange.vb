@@ -17,11 +17,11 @@ Public Class FormTimeChange
     Private Sub FormTimeChange_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ' The loop does not stop at a match, so the last row containing Title stays selected.
         For i As Integer = 0 To dgv_TimeTable.RowCount - 1
-            If InStr(CStr(dgv_TimeTable.Rows(i).Cells(9).Value), Title) > 0 Then
+            If InStr(CStr(dgv_TimeTable.Rows(i).Cells("clm_Title").Value), Title) > 0 Then
                 ' Keeps two rows above the match visible; a match at row 5 scrolls to row 3.
                 If i > 1 Then dgv_TimeTable.FirstDisplayedScrollingRowIndex = i - 2
                 dgv_TimeTable.Rows(i).Selected = True
-                dgv_TimeTable.CurrentCell = dgv_TimeTable(7, i)
+                dgv_TimeTable.CurrentCell = dgv_TimeTable("clm_StartTime", i)
 
             End If
         Next

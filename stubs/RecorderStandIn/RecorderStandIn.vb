@@ -12,7 +12,8 @@
 '
 ' Recorder pages: GET /, /reserve/b_rsv.htm, /reserve/N/reserve.htm (the list), /reserve/N/b_rsvinfo.htm?ID&n
 ' (selects the n-th; ?0&n a new one), /reserve/N/rsvinfo.htm (the selected one's form values),
-' POST /reserve/N/entry.htm (changes the selected one or adds the new one), GET /reserve/N/delete.htm,
+' POST /reserve/N/entry.htm (changes the selected one or adds the new one), GET /reserve/N/delete.htm (these two
+' answer 401 with a Basic challenge to a request without an Authorization header, of any value),
 ' /program/b_proginfo.htm?bExec=1 (model 2: selects a new one), /title/b_title.htm, /program/0/program.htm,
 ' /remote/remote.htm?key=XX (a remote-control key) and /@@@@@@HOST:PORT/ (the iEPG call-back: it connects
 ' to HOST:PORT, sends "GET / HTTP/1.0", reads the iEPG reply and reserves that programme).
@@ -93,8 +94,8 @@ Public Module StandIn
                 Loop
                 Console.WriteLine(lines(0))
                 Dim status = "200 OK"
-                Dim page = Enc.GetBytes(Answer(request(1), Enc.GetString(body, 0, got), status))
-                Dim reply = Encoding.ASCII.GetBytes("HTTP/1.1 " & status & vbCrLf & "Content-Type: text/html; charset=Shift_JIS" & vbCrLf &
+                Dim page = Enc.GetBytes(Answer(request(1), Enc.GetString(body, 0, got), status, lines.Any(Function(h) h.StartsWith("Authorization:", StringComparison.OrdinalIgnoreCase))))
+                Dim reply = Encoding.ASCII.GetBytes("HTTP/1.1 " & status & vbCrLf & If(status.StartsWith("401"), "WWW-Authenticate: Basic realm=""RD""" & vbCrLf, "") & "Content-Type: text/html; charset=Shift_JIS" & vbCrLf &
                     "Content-Length: " & page.Length & vbCrLf & "Connection: close" & vbCrLf & vbCrLf)
                 stream.Write(reply, 0, reply.Length)
                 stream.Write(page, 0, page.Length)
@@ -104,12 +105,17 @@ Public Module StandIn
         End Try
     End Sub
 
-    Private Function Answer(target As String, body As String, ByRef status As String) As String
+    Private Function Answer(target As String, body As String, ByRef status As String, authorized As Boolean) As String
         Dim q = target.IndexOf("?"c)
         Dim path = If(q < 0, target, target.Substring(0, q))
         Dim query = If(q < 0, "", target.Substring(q + 1))
         If path.StartsWith("/@@@@@@") Then Return CallBack(path.Substring(7).TrimEnd("/"c), status)
         Dim m = Regex.Match(path, "^/reserve/[0-9]+(/\w+\.htm)$")
+        ' As the recorder does, it asks for a login (any) before it changes or deletes a reservation.
+        If Not authorized AndAlso (m.Groups(1).Value = "/entry.htm" OrElse m.Groups(1).Value = "/delete.htm") Then
+            status = "401 Unauthorized"
+            Return Page("Unauthorized")
+        End If
         SyncLock Lock
             Select Case If(m.Success, m.Groups(1).Value, path)
                 Case "/"

@@ -96,7 +96,7 @@ Partial Public Class FormMain
             ' told so and the form closes.
             If cmb_Channel_list.Items.Count = 0 Then
                 System.Windows.Forms.MessageBox.Show("一致する予約がありませんでした", "エラー", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, System.Windows.Forms.MessageBoxDefaultButton.Button1)
-                Me.Close()
+                Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
             End If
 
             ' Settings are selected one by one until cmb_Genre shows the mapped genre for

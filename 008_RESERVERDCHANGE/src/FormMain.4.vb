@@ -460,7 +460,7 @@ Partial Public Class FormMain
                 End Select
             Else
                 MessageBox.Show("対象データがありませんでした", "", MessageBoxButtons.OK, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1)
-                Me.Close()
+                Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
             End If
 
         Catch ex As Exception

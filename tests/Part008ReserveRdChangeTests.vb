@@ -15,7 +15,7 @@ Public Class Part008ReserveRdChangeTests
             File.Copy(f, Path.Combine(getRec, "Get_RD" & Path.GetExtension(f)))
         Next
         Harness.WriteData(Path.Combine(getRec, "Get_RD.ChannelConvert"), "ＮＨＫ総合=NHK1", "日本テレビ=NTV")
-        Harness.Run(Path.Combine(getRec, "Get_RD.exe"), "Part008ReserveRdChangeTests.Close", "EpgNavi")
+        Harness.Run(Path.Combine(getRec, "Get_RD.exe"), "Part008ReserveRdChangeTests.Wait", "EpgNavi")
         File.WriteAllText(Path.Combine(root, "plugin", "act_rec", "RESERVE_RD_CHANGE.config"), "<?xml version=""1.0""?><ClassConfig>" &
             "<StartTime1minus>true</StartTime1minus><EndTime1plus>true</EndTime1plus><Extend_Time>60</Extend_Time></ClassConfig>")
         Harness.WriteData(Path.Combine(root, "data", "epg", "300509_test.dat"),
@@ -33,7 +33,7 @@ Public Class Part008ReserveRdChangeTests
         Return CType(Ui.Field(f, name), Control).Text
     End Function
 
-    Public Shared Sub Close(f As Form)
+    Public Shared Sub Shown(f As Form)
         Ui.Log("SHOWN " & Text(f, "txt_Title") & " " & Text(f, "txt_StartTime") & "-" & Text(f, "txt_EndTime") & " " & Text(f, "cmb_Broadcast") & " " & Text(f, "cmb_Channel_list"))
         f.Close()
     End Sub
@@ -41,7 +41,7 @@ Public Class Part008ReserveRdChangeTests
     <Fact>
     Public Sub Load_ShowsTheReservationThat005Fetched()
         Using rec As New Harness.Recorder(Seed)
-            Dim log = Change(Install(rec), "Close")
+            Dim log = Change(Install(rec), "Shown")
             Assert.Contains("SHOWN ニュース７ 19:00-19:30 地上デジタル ＮＨＫ総合", log)
         End Using
     End Sub

@@ -14,7 +14,7 @@ Partial Public Class FormMain
 
             ' The invariant culture makes the "/" in the yyyy/MM/dd format at 247 come out as
             ' a literal slash, whatever the user's regional settings are.
-            Application.CurrentCulture = Globalization.CultureInfo.InvariantCulture
+            Application.CurrentCulture = System.Globalization.CultureInfo.InvariantCulture
             Dim g As Drawing.Graphics = Drawing.Graphics.FromHwnd(Me.Handle)
             ' This is the ratio to the 96-DPI baseline, so 144 DPI gives 1.5.
             Me.DPI = g.DpiY / 96.0F
@@ -96,7 +96,7 @@ Partial Public Class FormMain
             ' told so and the form closes.
             If cmb_Channel_list.Items.Count = 0 Then
                 System.Windows.Forms.MessageBox.Show("一致する予約がありませんでした", "エラー", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, System.Windows.Forms.MessageBoxDefaultButton.Button1)
-                Me.Close()
+                Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
             End If
 
             ' Settings are selected one by one until cmb_Genre shows the mapped genre for

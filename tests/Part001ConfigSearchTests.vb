@@ -92,6 +92,7 @@ Public Class Part001ConfigSearchTests
             Ui.Click(f, "btn_Ok")
             Return
         End If
+        Ui.Log(Items(f, "cmb_AreaFile"))
         CType(Ui.Field(f, "lib_AreaMaster"), ListBox).SelectedIndex = 0
         Dim master = Grid(f, "dgr_ChannelMaster")
         Ui.Log("MASTER " & String.Join("|", master.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("CHANNEL_NAME").Value)))
@@ -112,6 +113,7 @@ Public Class Part001ConfigSearchTests
     Public Sub Channels_PickedFromTheAreaAddedRemovedMovedEditedAndWrittenOnOk()
         Dim root = Install()
         Dim log = Run(root, "EditChannels")
+        Assert.Contains("cmb_AreaFile: area_rdstyle", log)
         Assert.Contains("MASTER ＮＨＫ総合|ＮＨＫ教育|テレビ４", log)
         Assert.Contains("lib_UserChannel: ＮＨＫ教育|ＮＨＫ総合", log)
         ' The edit keeps the codes of the channel selected, not of the file's first line.
@@ -139,6 +141,10 @@ Public Class Part001ConfigSearchTests
     <Fact>
     Public Sub Plugins_OfTheFourKindsListedDescribedOrderedConfiguredAndSaved()
         Dim root = Install()
+        ' Only these plug-ins, whose order the lists then show.
+        For Each exe In Directory.GetFiles(Path.Combine(root, "plugin"), "*.exe", SearchOption.AllDirectories)
+            If Not {"Get_RdStyle.exe", "search_google.exe", "RESERVE_IEPG.exe"}.Contains(Path.GetFileName(exe)) Then File.Delete(exe)
+        Next
         FakePlugin(root, "get_rec")
         Dim actRec = FakePlugin(root, "act_rec")
         Dim log = Run(root, "ChoosePlugins")

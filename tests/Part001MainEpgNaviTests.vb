@@ -117,6 +117,7 @@ Public Class Part001MainEpgNaviTests
     <Fact>
     Public Sub FirstStart_AsksThenOpensSettingsThenFetchesTheGuide()
         Dim root = Harness.NewInstall()
+        File.Delete(Path.Combine(root, "master", "area", "area_rdstyle.dat"))
         Harness.WriteData(Path.Combine(root, "master", "area", "area1.dat"), "A01,テスト地域")
         Harness.WriteData(Path.Combine(root, "master", "channel", "ch1.dat"), "NHK1,area1.dat,A01,011,ＮＨＫ総合,1,")
         Plugin(root, "get_epg", "Get_RdStyle", "printf '" & Prog(0, "1", "NHK1", "05:00", "12:00", "NEWS", "") & "\r\n' > ../../data/epg/" & D(0, "yyMMdd") & "_rd.dat")

@@ -125,7 +125,7 @@ Partial Public Class FormMain
 
         End Try
     End Sub
-    Private Sub FormMain_Load(sender As Object, e As EventArgs)
+    Private Sub FormMain_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
             Me.SuspendLayout()
             'タブ領域のコントロール
@@ -162,15 +162,21 @@ Partial Public Class FormMain
             Path_Master_Tuner = ClassMain.GetAssmblyDirecrtory() + "\master\tuner\tuner.dat"
             Path_Master_Tuner_Dir = ClassMain.GetAssmblyDirecrtory() + "\master\tuner\"
             Path_Master_Header = ClassMain.GetAssmblyDirecrtory() + "\master\header\"
-            Path_Plugin_ActEpg = ClassMain.GetAssmblyDirecrtory() + "\plugin\act_epg\"
-            Path_Plugin_ActRec = ClassMain.GetAssmblyDirecrtory() + "\plugin\act_rec\"
-            Path_Plugin_GetEpg = ClassMain.GetAssmblyDirecrtory() + "\plugin\get_epg\"
-            Path_Plugin_GetRec = ClassMain.GetAssmblyDirecrtory() + "\plugin\get_rec\"
+            ' A plug-in started by a path with "\" under Mono misses its own .exe.config, so these
+            ' take the native separator.
+            Path_Plugin_ActEpg = (ClassMain.GetAssmblyDirecrtory() + "\plugin\act_epg\").Replace("\", Path.DirectorySeparatorChar)
+            Path_Plugin_ActRec = (ClassMain.GetAssmblyDirecrtory() + "\plugin\act_rec\").Replace("\", Path.DirectorySeparatorChar)
+            Path_Plugin_GetEpg = (ClassMain.GetAssmblyDirecrtory() + "\plugin\get_epg\").Replace("\", Path.DirectorySeparatorChar)
+            Path_Plugin_GetRec = (ClassMain.GetAssmblyDirecrtory() + "\plugin\get_rec\").Replace("\", Path.DirectorySeparatorChar)
             Path_User_Channel = ClassMain.GetAssmblyDirecrtory() + "\user_channel.dat"
             Path_Config_Xml = ClassMain.GetAssmblyDirecrtory() + "\config.xml"
             Path_Keyword_History = ClassMain.GetAssmblyDirecrtory() + "\keyword_history.txt"
             Path_Keyword_Favorite = ClassMain.GetAssmblyDirecrtory() + "\keyword_favorite.txt"
             Path_Program_Chase = ClassMain.GetAssmblyDirecrtory() + "\program_chase.txt"
+            ' The folders that the guide, the settings and the plug-ins read are made when missing.
+            For Each dir As String In New String() {Path_Data_Epg, Path_Data_Rec, Path_Master_Area, Path_Master_Channel, Path_Master_Icon, Path_Plugin_ActEpg, Path_Plugin_ActRec, Path_Plugin_GetEpg, Path_Plugin_GetRec}
+                ClassMain.Check_DirectoryExists(dir, True)
+            Next
             '
             ' タブを自作するための設定
             '
@@ -262,6 +268,7 @@ Partial Public Class FormMain
             ' continues; anything else closes the form.
             If File.Exists(Path_User_Channel) = False Then
                 Dim config_Channel As FormConfig = New FormConfig
+                config_Channel.cls_Config = cls_Config
                 If config_Channel.ShowDialog() = DialogResult.Yes Then
                     '設定保存
                     serializer = New XmlSerializer(GetType(ClassConfig))

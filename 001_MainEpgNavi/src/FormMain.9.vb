@@ -285,7 +285,9 @@ Partial Public Class FormMain
                 ' The key is the file name without extension and the value is the full path; the
                 ' first file wins for a key.
                 If hash_Icon(Path.GetFileNameWithoutExtension(sTarget)) Is Nothing Then
-                    hash_Icon.Add(Path.GetFileNameWithoutExtension(sTarget), sTarget)
+                    ' GDI+ opens the file itself, without Mono's "\" path mapping, so the separators
+                    ' are made native.
+                    hash_Icon.Add(Path.GetFileNameWithoutExtension(sTarget), sTarget.Replace("\", Path.DirectorySeparatorChar))
                 End If
             Next
         Catch ex As Exception
@@ -293,7 +295,7 @@ Partial Public Class FormMain
         End Try
     End Sub
 
-    Private Sub FormMain_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub FormMain_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         Try
             ' Keys act only while the program panel has focus.
             If pnl_ProgramMain.Focused = True Then
@@ -310,7 +312,7 @@ Partial Public Class FormMain
         End Try
     End Sub
 
-    Private Sub FormMain_Resize(sender As Object, e As System.EventArgs)
+    Private Sub FormMain_Resize(sender As Object, e As System.EventArgs) Handles MyBase.Resize
         ' The headers are realigned only once all three picture boxes exist.
         If pb_Program Is Nothing = False And pb_RowHeader Is Nothing = False And pb_ColumnHeader Is Nothing = False Then
             pb_RowHeader.Top = pb_Program.Top

@@ -1043,8 +1043,8 @@ Class ClassMain
                     dr("MEMO") = dv_Reserved(week_i).Item("MEMO")
                     dt.Rows.Add(dr)
                 Next
-                dv = New DataView(dt)
             End If
+            dv = New DataView(dt)
         Catch exc As Exception
             ' Errors from this method are logged under the tag "Read_dv_TodayReserved".
             Write_Error("Read_dv_TodayReserved", exc.Message)

@@ -223,7 +223,7 @@ Partial Public Class FormMain
             For Each tmp In URL.Split("&")
                 If InStr(tmp, "=") > 0 Then
                     If tmp.Split("=")(0).Trim = param_name Then
-                        Get_Param = tmp.Split("=")(1).Trim
+                        Get_Param = Mid(tmp, InStr(tmp, "=") + 1).Trim
                     End If
                 End If
             Next
@@ -278,8 +278,8 @@ Partial Public Class FormMain
             End If
 
             dv_UserChannel = dv_UserChannel
-            dv_Program = ClassMain.Read_dv_Program(str_Date, Path_Data_Epg)
-            dv_Reserved = ClassMain.Read_dv_Reserved(Path_Data_Rec)
+            Dim dv_Program As DataView = ClassMain.Read_dv_Program(str_Date, Path_Data_Epg)
+            Dim dv_Reserved As DataView = ClassMain.Read_dv_Reserved(Path_Data_Rec)
 
 
             If str_Channel = "" Then
@@ -352,7 +352,7 @@ Partial Public Class FormMain
         Try
 
             dv_UserChannel = dv_UserChannel
-            dv_Reserved = ClassMain.Read_dv_Reserved(Path_Data_Rec)
+            Dim dv_Reserved As DataView = ClassMain.Read_dv_Reserved(Path_Data_Rec)
 
             dv_Reserved = ClassMain.Remake_dv_Reserved(dv_Reserved)
 
@@ -401,7 +401,7 @@ Partial Public Class FormMain
                 Return epg
             End If
 
-            dv_Program = ClassMain.Read_dv_Program(Path_Data_Epg & str_File)
+            Dim dv_Program As DataView = ClassMain.Read_dv_Program(Path_Data_Epg & str_File)
 
             hash_ChannelName = hash_ChannelName
 

@@ -156,7 +156,7 @@ Class ClassMain
                     ' which uses the same ClassConfig schema. Only the RD_ connection fields are
                     ' copied. This runs after the saves above, so those saves do not write the
                     ' copied values into this add-on's settings file.
-                    Path_RD_Config = Get_UpDir_Path(GetAssmblyDirecrtory) & "\PLUGIN\GET_REC\" & cls_Config.RD_Config & ".config"
+                    Path_RD_Config = Get_UpDir_Path(GetAssmblyDirecrtory) & "\plugin\get_rec\" & cls_Config.RD_Config & ".config"
                     If File.Exists(Path_RD_Config) = True Then
                         Using stream As New FileStream(Path_RD_Config, FileMode.Open, FileAccess.Read)
                             '逆シリアル化して読み込み

@@ -5,7 +5,7 @@ Public Class FormConfig
     ''' The trailing backslash lets file names be joined directly below.
     ''' </summary>
     Private PluginFilePath As String = ClassMain.GetAssmblyDirecrtory() & "\"
-    Private Shared enc_jis As Text.Encoding = Text.Encoding.GetEncoding("Shift-JIS")
+    Private Shared enc_jis As System.Text.Encoding = System.Text.Encoding.GetEncoding("Shift-JIS")
 
     Private Sub Form_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
@@ -273,7 +273,7 @@ Public Class FormConfig
         Dim config As Object
         Dim PluginDirec As String = ""
         FileList = New System.Collections.ArrayList
-        PluginDirec = ClassMain.Get_UpDir_Path(ClassMain.GetAssmblyDirecrtory()) & "\PLUGIN\" & "GET_REC\"
+        PluginDirec = ClassMain.Get_UpDir_Path(ClassMain.GetAssmblyDirecrtory()) & "\plugin\" & "get_rec\"
         ' This call sits outside Get_Rec_Plugin's Try, so a missing GET_REC folder throws into
         ' Form_Load's catch instead of just leaving the list empty.
         Dim files As String() = System.IO.Directory.GetFiles(PluginDirec, "*.exe")

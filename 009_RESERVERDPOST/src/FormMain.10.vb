@@ -187,8 +187,9 @@ Partial Public Class FormMain
             message.Subject = "メール録画予約 " & Now()
             message.SubjectEncoding = set_encoding
             Dim Body As AlternateView = AlternateView.CreateAlternateViewFromString(txt_MailBody.Text, set_encoding, "text/plain")
-            'すべて7ビットで表現できる場合「7bit」を設定
-            Body.TransferEncoding = System.Net.Mime.TransferEncoding.SevenBit
+            ' Quoted-printable leaves the ASCII command as it is and carries the Shift-JIS title
+            ' intact (Mono's 7bit writer turns every byte above 127 into "?").
+            Body.TransferEncoding = System.Net.Mime.TransferEncoding.QuotedPrintable
             message.AlternateViews.Add(Body)
             smtp.Host = cls_Config.Mail_Smtp
             '送信（SMTP）サーバーポート指定の場合

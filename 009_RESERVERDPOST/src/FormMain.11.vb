@@ -18,7 +18,7 @@ Partial Public Class FormMain
             ' rebuilt list.
             idx = cmb_Channel_list.SelectedIndex
 
-            ary_Channel_list_value.Clear()
+            ary_Channel_list_value = New ArrayList
             Select Case cmb_Broadcast.Text
                 Case "指定なし"
                     cmb_Channel_list.Items.Clear()
@@ -49,7 +49,7 @@ Partial Public Class FormMain
 
                 Case "BSアナログ"
                     Call Make_ComboArray(cmb_Channel_list, ary_bsa_ch_text)    'Arraylistより追加
-                    ary_Channel_list_value = ary_bsa_ch_text       'チャンネル値の保存
+                    ary_Channel_list_value = ary_bsa_ch_value      'チャンネル値の保存
 
                     If cmb_Vrate.Text = "[TS]" Then
                         If cmb_Vrate IsNot Nothing AndAlso cmb_Vrate.Items.Count > 0 Then

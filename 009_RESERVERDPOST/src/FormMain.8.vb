@@ -46,9 +46,7 @@ Partial Public Class FormMain
             End If
 
             For i_loop = 0 To ary_uva_ch_text.Count - 1
-                ' Spaces are stripped on both sides, so "NHK 1" matches "NHK1". Only this band
-                ' compares against the resolved ch_construction; the later bands compare against
-                ' the raw Current_Channel.
+                ' Spaces are stripped on both sides, so "NHK 1" matches "NHK1".
                 If ary_uva_ch_text(i_loop).Replace(" ", "") = ch_construction.Replace(" ", "") Then
                     ' The list index is reused as the combo index, so the combo must be filled
                     ' from this same list before selecting.
@@ -77,7 +75,7 @@ Partial Public Class FormMain
             Next
 
             For i_loop = 0 To ary_uvd_ch_text.Count - 1
-                If ary_uvd_ch_text(i_loop).Replace(" ", "") = Current_Channel.Replace(" ", "") Then
+                If ary_uvd_ch_text(i_loop).Replace(" ", "") = ch_construction.Replace(" ", "") Then
                     Make_ComboArray(cmb_Channel_list, ary_uvd_ch_text)
                     cmb_Channel_list.SelectedIndex = i_loop
                     For i_loop2 = 0 To cmb_Broadcast.Items.Count - 1
@@ -91,7 +89,7 @@ Partial Public Class FormMain
             Next
 
             For i_loop = 0 To ary_bsa_ch_text.Count - 1
-                If ary_bsa_ch_text(i_loop).Replace(" ", "") = Current_Channel.Replace(" ", "") Then
+                If ary_bsa_ch_text(i_loop).Replace(" ", "") = ch_construction.Replace(" ", "") Then
                     Make_ComboArray(cmb_Channel_list, ary_bsa_ch_text)
                     cmb_Channel_list.SelectedIndex = i_loop
                     For i_loop2 = 0 To cmb_Broadcast.Items.Count - 1
@@ -113,7 +111,7 @@ Partial Public Class FormMain
             Next
 
             For i_loop = 0 To ary_bsd_ch_text.Count - 1
-                If ary_bsd_ch_text(i_loop).Replace(" ", "") = Current_Channel.Replace(" ", "") Then
+                If ary_bsd_ch_text(i_loop).Replace(" ", "") = ch_construction.Replace(" ", "") Then
                     Make_ComboArray(cmb_Channel_list, ary_bsd_ch_text)
                     cmb_Channel_list.SelectedIndex = i_loop
                     For i_loop2 = 0 To cmb_Broadcast.Items.Count - 1
@@ -127,7 +125,7 @@ Partial Public Class FormMain
             Next
 
             For i_loop = 0 To ary_csd_ch_text.Count - 1
-                If ary_csd_ch_text(i_loop).Replace(" ", "") = Current_Channel.Replace(" ", "") Then
+                If ary_csd_ch_text(i_loop).Replace(" ", "") = ch_construction.Replace(" ", "") Then
                     Make_ComboArray(cmb_Channel_list, ary_csd_ch_text)
                     cmb_Channel_list.SelectedIndex = i_loop
                     For i_loop2 = 0 To cmb_Broadcast.Items.Count - 1
@@ -141,7 +139,7 @@ Partial Public Class FormMain
             Next
 
             For i_loop = 0 To ary_l1_ch_text.Count - 1
-                If ary_l1_ch_text(i_loop).Replace(" ", "") = Current_Channel.Replace(" ", "") Then
+                If ary_l1_ch_text(i_loop).Replace(" ", "") = ch_construction.Replace(" ", "") Then
                     Make_ComboArray(cmb_Channel_list, ary_l1_ch_text)
                     cmb_Channel_list.SelectedIndex = i_loop
                     For i_loop2 = 0 To cmb_Broadcast.Items.Count - 1
@@ -165,7 +163,7 @@ Partial Public Class FormMain
             Next
 
             For i_loop = 0 To ary_l2_ch_text.Count - 1
-                If ary_l2_ch_text(i_loop).Replace(" ", "") = Current_Channel.Replace(" ", "") Then
+                If ary_l2_ch_text(i_loop).Replace(" ", "") = ch_construction.Replace(" ", "") Then
                     Make_ComboArray(cmb_Channel_list, ary_l2_ch_text)
                     cmb_Channel_list.SelectedIndex = i_loop
                     For i_loop2 = 0 To cmb_Broadcast.Items.Count - 1
@@ -187,7 +185,7 @@ Partial Public Class FormMain
             Next
 
             For i_loop = 0 To ary_l3_ch_text.Count - 1
-                If ary_l3_ch_text(i_loop).Replace(" ", "") = Current_Channel.Replace(" ", "") Then
+                If ary_l3_ch_text(i_loop).Replace(" ", "") = ch_construction.Replace(" ", "") Then
                     Make_ComboArray(cmb_Channel_list, ary_l3_ch_text)
                     cmb_Channel_list.SelectedIndex = i_loop
                     For i_loop2 = 0 To cmb_Broadcast.Items.Count - 1

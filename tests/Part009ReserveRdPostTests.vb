@@ -222,8 +222,8 @@ Public Class Part009ReserveRdPostTests
             Assert.StartsWith("地上デジタル 日本テレビ,夜のドラマ," & Day.ToString("yyyy/MM/dd(ddd)", Globalization.CultureInfo.InvariantCulture) & ",21:00,21:54,bExec=ON&", waiting)
             Assert.Empty(rec.Lines("list"))
             log = Harness.Run(exe, "Part009ReserveRdPostTests.RegisterWaitingList", "FILE=" & GuideFile, "ID=9")
-            Assert.Contains("ROW 1 地上デジタル 日本テレビ 夜のドラマ", log)
-            Assert.Contains("ROW 1 ＮＨＫ総合 追跡ニュース", log)
+            Assert.Contains("ROW True 地上デジタル 日本テレビ 夜のドラマ", log)
+            Assert.Contains("ROW True ＮＨＫ総合 追跡ニュース", log)
             Assert.Contains("MSG 完了: 正常に登録されました", log)
             Assert.Equal({"101,ON,夜のドラマ,TS,日本テレビ," & RdDay & ",21:00,21:54,第1話\r\nあらすじ", "102,ON,追跡ニュース,TS,ＮＨＫ総合," & RdDay & ",22:00,22:30,"},
                 rec.Lines("list"))

@@ -304,7 +304,7 @@ Partial Public Class FormMain
                         '未登録かチェック
                         If frm_Reserve_List.dgv_ReserveList.Item(26, i).Value <> "" Then
                             '予約済
-                            If frm_Reserve_List.dgv_ReserveList.Item(0, i).Value = 1 Then
+                            If frm_Reserve_List.dgv_ReserveList.Item(0, i).Value = True Then
                                 ' Recorder settings are fetched again before each row is posted.
                                 Get_RD(False)
                                 ' Only models 0, 1 and 2 post anything. Any other value skips the
@@ -323,7 +323,7 @@ Partial Public Class FormMain
                             End If
                         Else
                             '未予約
-                            If frm_Reserve_List.dgv_ReserveList.Item(0, i).Value = 1 Then
+                            If frm_Reserve_List.dgv_ReserveList.Item(0, i).Value = True Then
                                 Get_RD(False)
                                 Select Case cls_Config.RD_Model
                                     Case 0 'D入力末尾

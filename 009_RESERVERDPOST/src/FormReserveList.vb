@@ -298,7 +298,9 @@ Public Class FormReserveList
             If Me.ary_ChaseList.Count > 0 Or Me.dv_ReserveList IsNot Nothing Then
 
                 With dt_ReservedProgram.Columns
-                    .Add(New DataColumn("CHECK", GetType(Integer))) '00
+                    ' Boolean (1 and 0 are stored as True and False): Mono's check box cell ticks only a
+                    ' Boolean value.
+                    .Add(New DataColumn("CHECK", GetType(Boolean))) '00
                     .Add(New DataColumn("CHANNEL_NAME", GetType(String))) '01
                     .Add(New DataColumn("TITLE", GetType(String))) '02
                     .Add(New DataColumn("DATE", GetType(String))) '03

@@ -59,10 +59,8 @@ Public Class Part009ReserveRdPostTests
             Ui.Click(f, "btn_OK")
             Return
         End If
-        Later(f, Sub()
-                     Ui.Click(f, "btn_Copy")
-                     Ui.Click(f, "btn_Cancel")
-                 End Sub)
+        Ui.Click(f, "btn_Copy")
+        Ui.Click(f, "btn_Cancel")
     End Sub
 
     <Fact>
@@ -82,12 +80,7 @@ Public Class Part009ReserveRdPostTests
         Ui.Log("SHOWN " & String.Join(" ", CType(Ui.Field(f, "txt_Title"), TextBox).Text, CType(Ui.Field(f, "dtp_Date"), DateTimePicker).Value.ToString("yyyy/MM/dd"),
             CType(Ui.Field(f, "txt_StartTime"), MaskedTextBox).Text, CType(Ui.Field(f, "txt_EndTime"), MaskedTextBox).Text,
             Combo(f, "cmb_Broadcast").Text, Combo(f, "cmb_Channel_list").Text))
-        Later(f, Sub() Ui.Click(f, "btn_Regist"))
-    End Sub
-
-    ''' <summary>Runs ACT once the driver is free again to see the message boxes and dialogs it opens.</summary>
-    Private Shared Sub Later(f As Form, act As MethodInvoker)
-        f.BeginInvoke(act)
+        Ui.Click(f, "btn_Regist")
     End Sub
 
     <Fact>
@@ -114,7 +107,7 @@ Public Class Part009ReserveRdPostTests
         Combo(f, "cmb_Enc_type").SelectedItem = "R1"
         Combo(f, "cmb_Enc_type").SelectedItem = "TS"
         Ui.Log("TS " & Combo(f, "cmb_Vrate").Text & " " & bitrate.Enabled)
-        Later(f, Sub() Ui.Click(f, "btn_Regist"))
+        Ui.Click(f, "btn_Regist")
     End Sub
 
     <Fact>
@@ -133,11 +126,9 @@ Public Class Part009ReserveRdPostTests
     ''' <summary>Logs the broadcast choices, re-reads the recorder's form options, logs them again.</summary>
     Public Shared Sub Reread(f As Form)
         Ui.Log("BEFORE " & String.Join(",", Combo(f, "cmb_Broadcast").Items.Cast(Of String)))
-        Later(f, Sub()
-                     Ui.Click(f, "btn_GetRD")
-                     Ui.Log("AFTER " & String.Join(",", Combo(f, "cmb_Broadcast").Items.Cast(Of String)))
-                     f.Close()
-                 End Sub)
+        Ui.Click(f, "btn_GetRD")
+        Ui.Log("AFTER " & String.Join(",", Combo(f, "cmb_Broadcast").Items.Cast(Of String)))
+        f.Close()
     End Sub
 
     <Fact>
@@ -159,10 +150,8 @@ Public Class Part009ReserveRdPostTests
     Public Shared Sub SavePreset(f As Form)
         Combo(f, "cmb_Setting").Text = "ドラマ用"
         Combo(f, "cmb_Genre").SelectedIndex = 5
-        Later(f, Sub()
-                     Ui.Click(f, "btn_ConfigSetSave")
-                     f.Close()
-                 End Sub)
+        Ui.Click(f, "btn_ConfigSetSave")
+        f.Close()
     End Sub
 
     ''' <summary>Applies the first preset, then deletes it.</summary>
@@ -170,10 +159,8 @@ Public Class Part009ReserveRdPostTests
         Ui.Log("GENRE " & Combo(f, "cmb_Genre").Text)
         Combo(f, "cmb_Setting").SelectedIndex = 0
         Ui.Log("GENRE " & Combo(f, "cmb_Genre").Text)
-        Later(f, Sub()
-                     Ui.Click(f, "btn_ConfigSetDel")
-                     f.Close()
-                 End Sub)
+        Ui.Click(f, "btn_ConfigSetDel")
+        f.Close()
     End Sub
 
     <Fact>
@@ -193,7 +180,7 @@ Public Class Part009ReserveRdPostTests
     End Sub
 
     Public Shared Sub AddToWaitingList(f As Form)
-        Later(f, Sub() Ui.Click(f, "btn_RegistList"))
+        Ui.Click(f, "btn_RegistList")
     End Sub
 
     ''' <summary>Opens the waiting list, logs its rows and registers them.</summary>
@@ -202,13 +189,11 @@ Public Class Part009ReserveRdPostTests
             For Each row As DataGridViewRow In CType(Ui.Field(f, "dgv_ReserveList"), DataGridView).Rows
                 Ui.Log("ROW " & CStr(row.Cells(0).Value) & " " & CStr(row.Cells(1).Value) & " " & CStr(row.Cells(2).Value))
             Next
-            Later(f, Sub() Ui.Click(f, "btn_Regist"))
+            Ui.Click(f, "btn_Regist")
             Return
         End If
-        Later(f, Sub()
-                     Ui.Click(f, "btn_ReserveList")
-                     f.Close()
-                 End Sub)
+        Ui.Click(f, "btn_ReserveList")
+        f.Close()
     End Sub
 
     <Fact>
@@ -241,14 +226,12 @@ Public Class Part009ReserveRdPostTests
             Ui.Click(f, "btn_OK")
             Return
         End If
-        Later(f, Sub()
-                     Ui.Click(f, "btn_MailAdd")
-                     ' Ticking 実行 off and on again rebuilds the body with the new settings.
-                     CType(Ui.Field(f, "chk_BExec"), CheckBox).Checked = False
-                     CType(Ui.Field(f, "chk_BExec"), CheckBox).Checked = True
-                     Ui.Log("BODY " & CType(Ui.Field(f, "txt_MailBody"), TextBox).Text)
-                     Ui.Click(f, "btn_MailSend")
-                 End Sub)
+        Ui.Click(f, "btn_MailAdd")
+        ' Ticking 実行 off and on again rebuilds the body with the new settings.
+        CType(Ui.Field(f, "chk_BExec"), CheckBox).Checked = False
+        CType(Ui.Field(f, "chk_BExec"), CheckBox).Checked = True
+        Ui.Log("BODY " & CType(Ui.Field(f, "txt_MailBody"), TextBox).Text)
+        Ui.Click(f, "btn_MailSend")
     End Sub
 
     <Fact>

@@ -141,8 +141,6 @@ Public Module StandIn
                 Case "/rsvinfo.htm"
                     Return InfoPage()
                 Case "/entry.htm"
-                    ' A POST without a form is the plug-ins' authentication probe (rd_connect): no entry.
-                    If body = "" Then Return Page("")
                     Return Entry(Form(body))
                 Case "/delete.htm"
                     If Selected Is Nothing Then Return Message("予約が選択されていません")

@@ -117,8 +117,6 @@ Public Class Part001MainEpgNaviTests
     <Fact>
     Public Sub FirstStart_AsksThenOpensSettingsThenFetchesTheGuide()
         Dim root = Harness.NewInstall()
-        Harness.WriteData(Path.Combine(root, "master", "area", "area1.dat"), "A01,テスト地域")
-        Harness.WriteData(Path.Combine(root, "master", "channel", "ch1.dat"), "NHK1,area1.dat,A01,011,ＮＨＫ総合,1,")
         Plugin(root, "get_epg", "Get_RdStyle", "printf '" & Prog(0, "1", "NHK1", "05:00", "12:00", "NEWS", "") & "\r\n' > ../../data/epg/" & D(0, "yyMMdd") & "_rd.dat")
         Environment.SetEnvironmentVariable("EPG_START", "cancel")
         Dim log = Harness.Run(Path.Combine(root, "EpgNavi.exe"), "Part001MainEpgNaviTests.FirstStart")
@@ -128,7 +126,7 @@ Public Class Part001MainEpgNaviTests
         log = Harness.Run(Path.Combine(root, "EpgNavi.exe"), "Part001MainEpgNaviTests.FirstStart")
         Assert.Equal({"FORM FormMain: EpgNavi", "FORM FormStartup: EpgNavi 初回起動", "FORM FormConfig: 設定", "MSG 設定保存: 正常に保存しました。",
                       "MSG 取得確認: データが存在しませんでした。 今すぐ取得しますか？", "TABS " & D(0, "yyMMdd") & " sel=" & D(0, "yyMMdd"), "EXIT 0"}, log.Where(Function(l) Not l.StartsWith("ERR ")).ToArray())
-        Assert.Equal({"0,area1.dat,A01,ch1.dat,NHK1,011,ＮＨＫ総合,1,"}, File.ReadAllLines(Path.Combine(root, "user_channel.dat"), Harness.Enc))
+        Assert.Equal({"0,area_rdstyle.dat,13,channel_rdstyle.dat,NHK1,011,ＮＨＫ総合,1,"}, File.ReadAllLines(Path.Combine(root, "user_channel.dat"), Harness.Enc))
         Assert.Contains("<Plugin_GetEpg>Get_RdStyle.exe", File.ReadAllText(Path.Combine(root, "config.xml")))
         Assert.StartsWith("Get_RdStyle DAYS=8" & vbLf, Calls(root))
         Assert.StartsWith("ニュース・報道,DDEEFF" & vbLf, File.ReadAllText(Path.Combine(root, "master", "genre", "genre_main.dat"), Harness.Enc))

@@ -187,8 +187,9 @@ Partial Public Class FormMain
             message.Subject = "メール録画予約 " & Now()
             message.SubjectEncoding = set_encoding
             Dim Body As AlternateView = AlternateView.CreateAlternateViewFromString(txt_MailBody.Text, set_encoding, "text/plain")
-            'すべて7ビットで表現できる場合「7bit」を設定
-            Body.TransferEncoding = System.Net.Mime.TransferEncoding.SevenBit
+            ' Quoted-printable leaves the ASCII command as it is and carries the Shift-JIS title
+            ' intact (Mono's 7bit writer turns every byte above 127 into "?").
+            Body.TransferEncoding = System.Net.Mime.TransferEncoding.QuotedPrintable
             message.AlternateViews.Add(Body)
             smtp.Host = cls_Config.Mail_Smtp
             '送信（SMTP）サーバーポート指定の場合
@@ -303,7 +304,7 @@ Partial Public Class FormMain
                         '未登録かチェック
                         If frm_Reserve_List.dgv_ReserveList.Item(26, i).Value <> "" Then
                             '予約済
-                            If frm_Reserve_List.dgv_ReserveList.Item(0, i).Value = 1 Then
+                            If frm_Reserve_List.dgv_ReserveList.Item(0, i).Value = True Then
                                 ' Recorder settings are fetched again before each row is posted.
                                 Get_RD(False)
                                 ' Only models 0, 1 and 2 post anything. Any other value skips the
@@ -322,7 +323,7 @@ Partial Public Class FormMain
                             End If
                         Else
                             '未予約
-                            If frm_Reserve_List.dgv_ReserveList.Item(0, i).Value = 1 Then
+                            If frm_Reserve_List.dgv_ReserveList.Item(0, i).Value = True Then
                                 Get_RD(False)
                                 Select Case cls_Config.RD_Model
                                     Case 0 'D入力末尾

@@ -47,23 +47,33 @@ Public Class Harness
             Quote(exe) & " " & script & " " & String.Join(" ", args.Select(AddressOf Quote))) With {
             .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True}
         psi.EnvironmentVariables("MONO_IOMAP") = "all"
-        Dim lines As New List(Of String)
+        Dim lines As New List(Of String), errors As New List(Of String)
+        ' Read line by line and stop at the driver's end: a plug-in that the program started may
+        ' still hold the output open.
         Using p = Process.Start(psi)
+            AddHandler p.OutputDataReceived, Sub(s, e)
+                                                 If e.Data IsNot Nothing Then SyncLock lines : lines.Add(e.Data) : End SyncLock
+                                             End Sub
             AddHandler p.ErrorDataReceived, Sub(s, e)
-                                                If e.Data IsNot Nothing Then SyncLock lines : lines.Add("ERR " & e.Data) : End SyncLock
+                                                If e.Data IsNot Nothing Then SyncLock lines : errors.Add("ERR " & e.Data) : End SyncLock
                                             End Sub
+            p.BeginOutputReadLine()
             p.BeginErrorReadLine()
-            Dim output = p.StandardOutput.ReadToEndAsync()
             If Not p.WaitForExit(120000) Then
                 p.Kill()
-                Throw New TimeoutException(exe & " did not end: " & output.Result)
+                Throw New TimeoutException(exe & " did not end: " & String.Join(vbLf, lines))
             End If
-            p.WaitForExit()
-            SyncLock lines
-                lines.InsertRange(0, output.Result.Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Select(Function(l) l.TrimEnd(vbCr(0))))
-            End SyncLock
+            For i = 1 To 30
+                SyncLock lines
+                    If lines.Any(Function(l) l.StartsWith("EXIT ") OrElse l.StartsWith("CRASH ")) Then Exit For
+                End SyncLock
+                Threading.Thread.Sleep(100)
+            Next
+            Threading.Thread.Sleep(100)
         End Using
-        Return lines
+        SyncLock lines
+            Return lines.Concat(errors).ToList()
+        End SyncLock
     End Function
 
     Private Shared Function Quote(s As String) As String

@@ -126,6 +126,7 @@ Public Class Part005GetRdTests
         Assert.Contains(log, Function(l) l.StartsWith("MSG 完了: 作成されました。"))
         Assert.True(File.Exists(Path.Combine(root, "plugin", "get_rec", "Get_RD2.exe")))
         Assert.Equal("ＲＤ２台目", File.ReadAllLines(Path.Combine(root, "plugin", "get_rec", "Get_RD2.menu"), Harness.Enc)(0))
+        Assert.Equal(File.ReadAllText(Path.Combine(root, "plugin", "get_rec", "Get_RD.config")), File.ReadAllText(Path.Combine(root, "plugin", "get_rec", "Get_RD2.config")))
         Assert.Contains("MSG エラー: 色指定が正しくありません", log)
         Assert.Contains("HOST 127.0.0.1 COLOUR FF0000", log)
     End Sub

@@ -128,6 +128,8 @@ Public Class Part001MainEpgNaviTests
                       "MSG 取得確認: データが存在しませんでした。 今すぐ取得しますか？", "TABS " & D(0, "yyMMdd") & " sel=" & D(0, "yyMMdd"), "EXIT 0"}, log.Where(Function(l) Not l.StartsWith("ERR ")).ToArray())
         Assert.Equal({"0,area_rdstyle.dat,13,channel_rdstyle.dat,NHK1,011,ＮＨＫ総合,1,"}, File.ReadAllLines(Path.Combine(root, "user_channel.dat"), Harness.Enc))
         Assert.Contains("<Plugin_GetEpg>Get_RdStyle.exe", File.ReadAllText(Path.Combine(root, "config.xml")))
+        ' A font that isn't installed is kept, not swapped for the first family (a symbol font here).
+        Assert.Contains("<fnt_Time>ＭＳ ゴシック</fnt_Time>", File.ReadAllText(Path.Combine(root, "config.xml")))
         Assert.StartsWith("Get_RdStyle DAYS=8" & vbLf, Calls(root))
         Assert.StartsWith("ニュース・報道,DDEEFF" & vbLf, File.ReadAllText(Path.Combine(root, "master", "genre", "genre_main.dat"), Harness.Enc))
         Assert.Contains("fontcolor05=", File.ReadAllText(Path.Combine(root, "master", "header", "header_time.dat"), Harness.Enc))

@@ -81,14 +81,14 @@ Partial Public Class FormConfig
                 Dim fc As New Drawing.Text.InstalledFontCollection
                 For Each font As FontFamily In fc.Families
                     .Items.Add(font.Name)
-                    ' If the saved font is not installed, the index stays 0 and the first family
-                    ' is selected.
+                    ' A saved font that is not installed stays as typed text, and drawing falls back
+                    ' to a font the system has (the first family can be a symbol font under Mono).
                     If font.Name = cls_Config.fnt_Time Then cnt_TimeSel = cnt_TimeFont
                     cnt_TimeFont += 1
                 Next
 
                 .EndUpdate()
-                .SelectedIndex = cnt_TimeSel
+                .Text = cls_Config.fnt_Time
             End With
             chk_TimeBold.Checked = cls_Config.chk_TimeBold
             ' No range check here, unlike the window and tooltip values below: a saved size
@@ -112,7 +112,7 @@ Partial Public Class FormConfig
                 Next
 
                 .EndUpdate()
-                .SelectedIndex = cnt_TitleSel
+                .Text = cls_Config.fnt_Title
             End With
             chk_TitleBold.Checked = cls_Config.chk_TitleBold
             nud_Title.Value = cls_Config.nud_Title
@@ -134,7 +134,7 @@ Partial Public Class FormConfig
                 Next
 
                 .EndUpdate()
-                .SelectedIndex = cnt_DetailSel
+                .Text = cls_Config.fnt_Detail
             End With
             chk_DetailBold.Checked = cls_Config.chk_DetailBold
             nud_Detail.Value = cls_Config.nud_Detail
@@ -155,7 +155,7 @@ Partial Public Class FormConfig
                 Next
 
                 .EndUpdate()
-                .SelectedIndex = cnt_TimeLabelSel
+                .Text = cls_Config.fnt_TimeLabel
             End With
             nud_TimeLabel.Value = cls_Config.nud_TimeLabel
 
@@ -174,7 +174,7 @@ Partial Public Class FormConfig
                 Next
 
                 .EndUpdate()
-                .SelectedIndex = cnt_ChannelLabelSel
+                .Text = cls_Config.fnt_ChannelLabel
             End With
 
             ' These click-action lists are built from whatever is checked in clb_ActEpg and

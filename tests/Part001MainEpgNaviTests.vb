@@ -491,6 +491,7 @@ Public Class Part001MainEpgNaviTests
                 Ui.Click(f, "btn_SearchList")
                 Later(f, Sub()
                              Ui.Click(f, "mnu_Config")
+                             Ui.Log("GRID " & Hex(CType(Ui.Field(f, "img_Program"), Drawing.Bitmap).GetPixel(100, Y(10, 0)).ToArgb()))
                              Ui.Click(f, "mnu_Version")
                              f.Close()
                          End Sub)
@@ -498,17 +499,19 @@ Public Class Part001MainEpgNaviTests
                 Ui.Log("VERSION " & CType(Ui.Field(f, "lbl_Version"), Label).Text)
                 f.Close()
             Case "FormConfig"
-                Ui.Click(f, "btn_Cancel")
+                Ui.Click(f, "btn_OK")
             Case Else
                 f.Close()
         End Select
     End Sub
 
+    ''' <summary>Settings saved from the menu leave the guide drawn on its new canvas.</summary>
     <Fact>
     Public Sub Windows_SearchListSettingsAndVersionOpen()
-        Dim root = Install()
+        Dim root = Install("<Plugin_GetEpg>Get_RdStyle.exe</Plugin_GetEpg>")
         Dim log = Harness.Run(Path.Combine(root, "EpgNavi.exe"), "Part001MainEpgNaviTests.OtherWindows")
-        Assert.Equal({"FORM FormMain: EpgNavi", "FORM FormSearch: 一覧検索", "FORM FormConfig: 設定", "FORM FormVersion: EpgNavi バージョン情報", "VERSION ver.1.0.0 (0)", "EXIT 0"},
+        Assert.Equal({"FORM FormMain: EpgNavi", "FORM FormSearch: 一覧検索", "FORM FormConfig: 設定", "MSG 設定保存: 正常に保存しました。", "GRID FFFFDDEE",
+                      "FORM FormVersion: EpgNavi バージョン情報", "VERSION ver.1.0.0 (0)", "EXIT 0"},
                      log.Where(Function(l) Not l.StartsWith("ERR ")).ToArray())
     End Sub
 

@@ -159,7 +159,9 @@ Partial Public Class FormMain
                 GC.Collect()
 
                 ' The handler is called directly, and EventArgs.Empty takes the place of the
-                ' sender. The handler must not rely on sender being a control.
+                ' sender. The handler must not rely on sender being a control. It redraws only a
+                ' changed day, and the canvas above is new, so the day is cleared first.
+                Current_Date = ""
                 tab_Main_SelectedIndexChanged(EventArgs.Empty, EventArgs.Empty)
             End If
 

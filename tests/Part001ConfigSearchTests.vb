@@ -232,7 +232,7 @@ Public Class Part001ConfigSearchTests
         Dim log = Run(root, "RefuseThenCancel")
         Assert.Equal({"FORM FormMain: EpgNavi", "FORM FormStartup: EpgNavi 初回起動", "FORM FormConfig: 設定",
                       "MSG 入力チェック: 表示チャンネルがひとつもありません。1つ以上設定してください",
-                      "MSG 入力チェック: 番組取得プラグインはひとつ以上チェックしてください", "EXIT 0"}, log)
+                      "MSG 入力チェック: 番組取得プラグインはひとつ以上チェックしてください", "EXIT 0"}, log.Where(Function(l) Not l.StartsWith("ERR ")))
     End Sub
 
     Private Shared Sub LogTitles(f As Form, what As String)

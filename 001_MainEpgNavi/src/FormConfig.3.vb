@@ -71,8 +71,6 @@ Partial Public Class FormConfig
                 rbo_MM.Checked = True
             End If
 
-            Dim cnt_TimeFont As Integer = 0
-            Dim cnt_TimeSel As Integer = 0
             With fnt_Time
                 .Text = ""
                 .Items.Clear()
@@ -81,13 +79,11 @@ Partial Public Class FormConfig
                 Dim fc As New Drawing.Text.InstalledFontCollection
                 For Each font As FontFamily In fc.Families
                     .Items.Add(font.Name)
-                    ' A saved font that is not installed stays as typed text, and drawing falls back
-                    ' to a font the system has (the first family can be a symbol font under Mono).
-                    If font.Name = cls_Config.fnt_Time Then cnt_TimeSel = cnt_TimeFont
-                    cnt_TimeFont += 1
                 Next
 
                 .EndUpdate()
+                ' A saved font that is not installed stays as typed text, and drawing falls back
+                ' to a font the system has (the first family can be a symbol font under Mono).
                 .Text = cls_Config.fnt_Time
             End With
             chk_TimeBold.Checked = cls_Config.chk_TimeBold
@@ -97,8 +93,6 @@ Partial Public Class FormConfig
             nud_Time.Value = cls_Config.nud_Time
             cbtn_Time.SelectedColor = ClassMain.Get_Color(cls_Config.cbtn_Time, Color.Black)
 
-            Dim cnt_TitleFont As Integer = 0
-            Dim cnt_TitleSel As Integer = 0
             With fnt_Title
                 .Text = ""
                 .Items.Clear()
@@ -107,8 +101,6 @@ Partial Public Class FormConfig
                 Dim fc As New Drawing.Text.InstalledFontCollection
                 For Each font As FontFamily In fc.Families
                     .Items.Add(font.Name)
-                    If font.Name = cls_Config.fnt_Title Then cnt_TitleSel = cnt_TitleFont
-                    cnt_TitleFont += 1
                 Next
 
                 .EndUpdate()
@@ -119,8 +111,6 @@ Partial Public Class FormConfig
             cbtn_Title.SelectedColor = ClassMain.Get_Color(cls_Config.cbtn_Title, Color.Blue)
 
             chk_DetailVisible.Checked = cls_Config.chk_DetailVisible
-            Dim cnt_DetailFont As Integer = 0
-            Dim cnt_DetailSel As Integer = 0
             With fnt_Detail
                 .Text = ""
                 .Items.Clear()
@@ -129,8 +119,6 @@ Partial Public Class FormConfig
                 Dim fc As New Drawing.Text.InstalledFontCollection
                 For Each font As FontFamily In fc.Families
                     .Items.Add(font.Name)
-                    If font.Name = cls_Config.fnt_Detail Then cnt_DetailSel = cnt_DetailFont
-                    cnt_DetailFont += 1
                 Next
 
                 .EndUpdate()
@@ -140,8 +128,6 @@ Partial Public Class FormConfig
             nud_Detail.Value = cls_Config.nud_Detail
             cbtn_Detail.SelectedColor = ClassMain.Get_Color(cls_Config.cbtn_Detail, Color.Gray)
 
-            Dim cnt_TimeLabelFont As Integer = 0
-            Dim cnt_TimeLabelSel As Integer = 0
             With fnt_TimeLabel
                 .Text = ""
                 .Items.Clear()
@@ -150,8 +136,6 @@ Partial Public Class FormConfig
                 Dim fc As New Drawing.Text.InstalledFontCollection
                 For Each font As FontFamily In fc.Families
                     .Items.Add(font.Name)
-                    If font.Name = cls_Config.fnt_TimeLabel Then cnt_TimeLabelSel = cnt_TimeLabelFont
-                    cnt_TimeLabelFont += 1
                 Next
 
                 .EndUpdate()
@@ -159,8 +143,6 @@ Partial Public Class FormConfig
             End With
             nud_TimeLabel.Value = cls_Config.nud_TimeLabel
 
-            Dim cnt_ChannelLabelFont As Integer = 0
-            Dim cnt_ChannelLabelSel As Integer = 0
             With fnt_ChannelLabel
                 .Text = ""
                 .Items.Clear()
@@ -169,8 +151,6 @@ Partial Public Class FormConfig
                 Dim fc As New Drawing.Text.InstalledFontCollection
                 For Each font As FontFamily In fc.Families
                     .Items.Add(font.Name)
-                    If font.Name = cls_Config.fnt_ChannelLabel Then cnt_ChannelLabelSel = cnt_ChannelLabelFont
-                    cnt_ChannelLabelFont += 1
                 Next
 
                 .EndUpdate()

@@ -33,6 +33,7 @@ Public Module StandIn
     Private ReadOnly Broadcasts As String() = {"地上デジタル", "BSデジタル"}
     Private ReadOnly BroadcastValues As String() = {"2", "4"}
     Private ReadOnly ChannelArrays As String() = {"uvd_ch", "bsd_ch"}
+    Private ReadOnly AllChannelArrays As String() = {"uva_ch", "bsa_ch", "uvd_ch", "bsd_ch", "csd_ch", "l1_ch", "l2_ch", "l3_ch"}
     Private ReadOnly Channels As String()() = {New String() {"ＮＨＫ総合", "ＮＨＫ教育", "日本テレビ", "ＴＢＳ", "フジテレビ"}, New String() {"ＢＳ１", "ＢＳプレミアム"}}
     Private ReadOnly ChannelValues As String()() = {New String() {"011", "021", "041", "061", "081"}, New String() {"101", "103"}}
     Private ReadOnly Genres As String() = {"____ ジャンルなし", "____ アニメ／特撮全般", "____ スポーツ全般", "____ その他", "____ ﾄﾞｷｭﾒﾝﾀﾘｰ教養全般",
@@ -219,7 +220,7 @@ Public Module StandIn
             {New String() {"bcmedia_current", CStr(band)}}, {New String() {"maiyoubi_flg", If(weekly >= 0, "1", "0")}},
             {New String() {"date_current", "0"}}, {New String() {"date1_current", CStr(weekday)}},
             {New String() {"folder_current", """指定なし"""}}}
-        For Each a In {"uva_ch", "bsa_ch", "uvd_ch", "bsd_ch", "csd_ch", "l1_ch", "l2_ch", "l3_ch"}
+        For Each a In AllChannelArrays
             vars.Add({a & "_current", CStr(If(a = ChannelArrays(band), Math.Max(ch, 0), 0))})
         Next
         For Each a In {"genre", "media", "vrate", "amode", "dvdr", "lvoice", "mutechapter", "magicchapter", "cmchapter", "edge", "auto_del", "rec_priority"}
@@ -230,7 +231,7 @@ Public Module StandIn
         Next
         Arrays(sb, "genre", Genres, Enumerable.Range(0, Genres.Length).Select(Function(i) CStr(i)).ToArray())
         Arrays(sb, "bcmedia", Broadcasts, BroadcastValues)
-        For Each a In {"uva_ch", "bsa_ch", "uvd_ch", "bsd_ch", "csd_ch", "l1_ch", "l2_ch", "l3_ch"}
+        For Each a In AllChannelArrays
             Dim b = Array.IndexOf(ChannelArrays, a)
             Arrays(sb, a, If(b < 0, New String() {}, Channels(b)), If(b < 0, New String() {}, ChannelValues(b)))
         Next

@@ -74,7 +74,7 @@ Public Class Part001MainEpgNaviTests
         Ui.Invoke(f, "pb_Program_MouseUp", Grid(f), New MouseEventArgs(button, 1, x, y, 0))
     End Sub
 
-    ''' <summary>Runs ACTION after the script returns: a modal window opened inside a script gets no script.</summary>
+    ''' <summary>Runs ACTION once the script has returned.</summary>
     Private Shared Sub Later(f As Form, action As Action)
         f.BeginInvoke(action)
     End Sub

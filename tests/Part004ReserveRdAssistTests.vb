@@ -18,16 +18,12 @@ Public Class Part004ReserveRdAssistTests
         Return {"6D", "53", "45", "44"}.Concat(Enumerable.Repeat("C0", c0)).Concat(Enumerable.Repeat(If(c4 > 0, "C4", "CC"), Math.Abs(c4))).Concat({"44"}).ToArray()
     End Function
 
-    Public Shared Sub NoWindow(f As Form)
-        f.Close()
-    End Sub
-
     <Fact>
     Public Sub Keys_BringTheRecordersGuideToAProgrammeTwoDaysAhead()
         Using rec As New Harness.Recorder()
             Dim file = ""
             Dim exe = Install(rec.Port, 2, file)
-            Dim log = Harness.Run(exe, "Part004ReserveRdAssistTests.NoWindow", "FILE=" & file, "ID=8")
+            Dim log = Harness.Run(exe, "Ui.CloseWindow", "FILE=" & file, "ID=8")
             Assert.Equal(Expected(2), rec.Lines("keys"))
             Assert.DoesNotContain(log, Function(l) l.StartsWith("MSG"))
         End Using
@@ -38,7 +34,7 @@ Public Class Part004ReserveRdAssistTests
         Using rec As New Harness.Recorder()
             Dim file = ""
             Dim exe = Install(rec.Port, 9, file)
-            Harness.Run(exe, "Part004ReserveRdAssistTests.NoWindow", "FILE=" & file, "ID=8")
+            Harness.Run(exe, "Ui.CloseWindow", "FILE=" & file, "ID=8")
             Assert.Equal(Expected(9), rec.Lines("keys"))
         End Using
     End Sub

@@ -21,17 +21,13 @@ Public Class Part005GetRdTests
         Harness.WriteData(Path.Combine(dir, "Get_RD.ChannelConvert"), "ＮＨＫ総合=NHK1", "ＢＳ１=BS1")
     End Sub
 
-    Public Shared Sub NoWindow(f As Form)
-        f.Close()
-    End Sub
-
     <Fact>
     Public Sub Fetch_WritesTheRecordersReservationsForEpgNavi()
         Dim exe = ""
         Dim root = Install(exe)
         Using rec As New Harness.Recorder(Seed)
             Configure(exe, rec.Port)
-            Dim log = Harness.Run(exe, "Part005GetRdTests.NoWindow", "EpgNavi")
+            Dim log = Harness.Run(exe, "Ui.CloseWindow", "EpgNavi")
             Assert.Equal({"101,NHK1,2030,05,09,,,,,21:00,21:54,ニュース,,,FF8000,R1,,,True,", "102,BS1,,,,,,,月,22:00,22:54,ドラマ,,,FF8000,R2,,,False,"},
                 File.ReadAllLines(Path.Combine(root, "data", "rec", "Get_RD.dat"), Harness.Enc))
             Assert.DoesNotContain(log, Function(l) l.StartsWith("MSG") OrElse l.StartsWith("FORM"))
@@ -49,7 +45,7 @@ Public Class Part005GetRdTests
         Configure(exe, port)
         Dim dat = Path.Combine(root, "data", "rec", "Get_RD.dat")
         Harness.WriteData(dat, "1,NHK1,2030,05,09,,,,,21:00,21:54,前の予約,,,FF8000,R1,,,True,")
-        Dim log = Harness.Run(exe, "Part005GetRdTests.NoWindow", "EpgNavi")
+        Dim log = Harness.Run(exe, "Ui.CloseWindow", "EpgNavi")
         Assert.Contains("MSG エラー: RDに到達できませんでした。ネットワーク、設定など確認してください", log)
         Assert.Equal({"1,NHK1,2030,05,09,,,,,21:00,21:54,前の予約,,,FF8000,R1,,,True,"}, File.ReadAllLines(dat, Harness.Enc))
     End Sub

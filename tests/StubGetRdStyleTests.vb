@@ -1,9 +1,5 @@
 ''' <summary>The get_epg stand-in Get_RdStyle.exe, started as 001 starts it: plugin\get_epg\Get_RdStyle.exe DAYS=n.</summary>
 Public Class StubGetRdStyleTests
-    Public Shared Sub NoWindow(f As Form)
-        f.Close()
-    End Sub
-
     <Fact>
     Public Sub GetEpg_WritesEachBroadcastDayOfTheTimetableForTheUsersChannels()
         Dim root = Harness.NewInstall()
@@ -15,7 +11,7 @@ Public Class StubGetRdStyleTests
             "CH1," & "日月火水木金土"(first.AddDays(1).DayOfWeek) & ",24:30,29:00,深夜の映画,,,映画,,再",
             "CH2,月火水木金土日,12:00,13:00,他局の番組,,,,,")
         Harness.WriteData(Path.Combine(root, "user_channel.dat"), "0,area_rdstyle.dat,13,channel_rdstyle.dat,CH1,011,第一,1,")
-        Assert.Contains("EXIT 0", Harness.Run(exe, "StubGetRdStyleTests.NoWindow", "DAYS=3"))
+        Assert.Contains("EXIT 0", Harness.Run(exe, "Ui.CloseWindow", "DAYS=3"))
 
         Dim epg = Path.Combine(root, "data", "epg")
         Dim name = Function(d As Date) d.ToString("yyMMdd") & "_rdstyle.dat"
@@ -26,6 +22,6 @@ Public Class StubGetRdStyleTests
         Assert.Equal({morning(first.AddDays(1)), "2,channel_rdstyle.dat,CH1," & first.AddDays(2).ToString("yyyy,MM,dd") & ",00:30,05:00,深夜の映画,,,映画,,,再,,,,,"},
                      File.ReadAllLines(Path.Combine(epg, name(first.AddDays(1))), Harness.Enc))
 
-        Assert.Contains("MSG 確認: この機能に設定はありません", Harness.Run(exe, "StubGetRdStyleTests.NoWindow", "config"))
+        Assert.Contains("MSG 確認: この機能に設定はありません", Harness.Run(exe, "Ui.CloseWindow", "config"))
     End Sub
 End Class

@@ -11,6 +11,11 @@ Public Class Ui
         Console.Out.Flush()
     End Sub
 
+    ''' <summary>The script for a run whose windows the test only closes.</summary>
+    Public Shared Sub CloseWindow(f As Form)
+        f.Close()
+    End Sub
+
     ''' <summary>The next message box is answered with this button (otherwise OK / Yes).</summary>
     Public Shared Sub Answer(result As DialogResult)
         Answers.Enqueue(result)

@@ -368,8 +368,12 @@ Public Class Part001ConfigSearchTests
         SelectRow(Grid(f, "dgr_Program"), 0)
         Ui.Invoke(f, "dgr_DoubleClick", Grid(f, "dgr_Program"), EventArgs.Empty)
         CType(Ui.Field(f, "tab_Main"), TabControl).SelectedIndex = 1
-        RightClick(f, "dgr_Reserved", 0)
+        Dim row = Function(id As String) Grid(f, "dgr_Reserved").Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("R_ID").Value) = id).Index
+        RightClick(f, "dgr_Reserved", row("101"))
         CType(Ui.Field(f, "cms_Reserved"), ContextMenuStrip).Items(0).PerformClick()
+        Ui.Invoke(f, "dgr_DoubleClick", Grid(f, "dgr_Reserved"), EventArgs.Empty)
+        ' A weekly reservation has no start date: it gets today's broadcast day.
+        SelectRow(Grid(f, "dgr_Reserved"), row("102"))
         Ui.Invoke(f, "dgr_DoubleClick", Grid(f, "dgr_Reserved"), EventArgs.Empty)
         CloseAll(f)
     End Sub
@@ -379,15 +383,18 @@ Public Class Part001ConfigSearchTests
         Dim root = Install("<cmb_ProgramClick>Fake</cmb_ProgramClick><cmb_ReservedClick>Fake</cmb_ReservedClick>" &
                            "<Plugin_ActEpg>Fake.exe,search_google.exe</Plugin_ActEpg><Plugin_ActRec>Fake.exe</Plugin_ActRec>")
         Dim actEpg = FakePlugin(root, "act_epg"), actRec = FakePlugin(root, "act_rec")
+        Harness.WriteData(Path.Combine(root, "data", "rec", "Get_RD.dat"), "101,NHK1," & Day.ToString("yyyy,MM,dd") & ",,,,,19:00,19:30,ニュース７,,,FF8000,R1,,,True,",
+                          "102,TV4,,,,,,,火,21:00,22:54,映画劇場,,,FF8000,R1,,,True,")
         Dim log = Run(root, "RunPlugins")
         Assert.Equal({"MENU Fake|search_google|番組追跡へ追加", "MENU Fake"}, log.Where(Function(l) l.StartsWith("MENU")))
         Dim args = Path.Combine(root, "args.txt")
         For wait = 1 To 50
-            If File.Exists(args) AndAlso Read(root, "args.txt").Length = 4 Then Exit For
+            If File.Exists(args) AndAlso Read(root, "args.txt").Length = 5 Then Exit For
             Threading.Thread.Sleep(200)
         Next
         Dim guide = actEpg & " FILE=" & Day.ToString("yyMMdd") & "_test.dat ID="
         Dim reservation = actRec & " FILE=Get_RD.dat ID=101 DATE=" & Day.ToString("yyMMdd") & " CHANNEL=NHK1"
-        Assert.Equal({guide & "1", guide & "3", reservation, reservation}, Read(root, "args.txt").OrderBy(Function(l) l))
+        Dim weekly = actRec & " FILE=Get_RD.dat ID=102 DATE=" & Day.ToString("yyMMdd") & " CHANNEL=TV4"
+        Assert.Equal({guide & "1", guide & "3", reservation, reservation, weekly}, Read(root, "args.txt").OrderBy(Function(l) l))
     End Sub
 End Class

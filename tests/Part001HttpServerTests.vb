@@ -54,10 +54,15 @@ Public Class Part001HttpServerTests
         End Sub
 
         ''' <summary>Sends a request as a browser does and returns the page after the headers.</summary>
-        Public Function Request(method As String, url As String, Optional body As String = "") As String
-            Using c As New TcpClient("127.0.0.1", Port), s = c.GetStream(), r As New StreamReader(s, Encoding.Default)
-                Dim req = Encoding.Default.GetBytes(method & " " & url & " HTTP/1.0" & vbCrLf & "Content-Length: " & body.Length & vbCrLf & vbCrLf & body)
+        Public Function Request(method As String, url As String, Optional body As String = "", Optional bodyLater As Boolean = False) As String
+            Using c As New TcpClient("127.0.0.1", Port) With {.ReceiveTimeout = 5000}, s = c.GetStream(), r As New StreamReader(s, Encoding.Default)
+                Dim req = Encoding.Default.GetBytes(method & " " & url & " HTTP/1.0" & vbCrLf & "Content-Length: " & body.Length & vbCrLf & vbCrLf & If(bodyLater, "", body))
                 s.Write(req, 0, req.Length)
+                If bodyLater Then
+                    ' The body in a second packet, as a browser may send it.
+                    Threading.Thread.Sleep(300)
+                    s.Write(Encoding.Default.GetBytes(body), 0, body.Length)
+                End If
                 Dim page = r.ReadToEnd()
                 Return page.Substring(page.IndexOf(vbCrLf & vbCrLf) + 4)
             End Using
@@ -115,6 +120,8 @@ Public Class Part001HttpServerTests
     <Fact>
     Public Sub Login_WrongPasswordAndExpiredSessionGetTheirMessages()
         Assert.Contains("パスワードが違います", S.Request("POST", "/menu.htm", "password=abcdf"))
+        Assert.Contains("パスワードが違います", S.Request("POST", "/menu.htm", "password="))
+        Assert.Contains("epg.htm?session=", S.Request("POST", "/menu.htm", "password=abcde", True))
         Dim session = S.Login("abcde")
         Threading.Thread.Sleep(6000)
         Assert.Contains("セッションがタイムアウトしました。", S.Request("GET", "/epg.htm?session=" & session))

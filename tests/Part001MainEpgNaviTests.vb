@@ -213,7 +213,7 @@ Public Class Part001MainEpgNaviTests
             Harness.WriteData(rec, "201,NHK1," & D(0, "yyyy,MM,dd") & ",,,,,08:00,09:00,朝のドラマ,,,FF8000,R1,,,True,")
             File.Delete(rec.Replace("rec2", "rec1"))
             If how = "F5" Then
-                pnl.Focus()
+                Press(f, MouseButtons.Left, 10, 10)
                 Ui.Invoke(f, "FormMain_KeyDown", f, New KeyEventArgs(Keys.F5))
             Else
                 Ui.Click(f, how)
@@ -336,6 +336,8 @@ Public Class Part001MainEpgNaviTests
 
     Public Shared Sub Week(f As Form)
         Dim header = Function(x As Integer) Ui.Invoke(f, "pb_ColumnHeader_DoubleClick", Nothing, New MouseEventArgs(MouseButtons.Left, 2, x, 10, 0))
+        ' From the second day tab, as from the first.
+        CType(Ui.Field(f, "tab_Main"), TabControl).SelectedIndex = 1
         header(120)
         Dim boxes = Grid(f).Controls.Cast(Of Control).Where(Function(c) c.Name <> "").OrderBy(Function(c) c.Left).Select(Function(c) c.Name & "@" & c.Left \ 109)
         Ui.Log("WEEK " & Tabs(f) & " " & Grid(f).Width & " " & String.Join(" ", boxes))

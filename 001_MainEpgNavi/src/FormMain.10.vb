@@ -66,7 +66,7 @@ Partial Public Class FormMain
 
                             channel = Get_Param(data, "channel")
 
-                            If channel = "" Then
+                            If data = "" Then
                                 '再読み込み
                                 totalbytes = stream.Read(bytes, 0, bytes.Length)
                                 recv_data = Encoding.Default.GetString(bytes, 0, totalbytes)
@@ -125,7 +125,7 @@ Partial Public Class FormMain
                         password = Get_Param(data, "password")
 
                         'login.htmでポストされたか
-                        If password = "" Then
+                        If data = "" Then
                             '再読み込み
                             totalbytes = stream.Read(bytes, 0, bytes.Length)
                             recv_data = Encoding.Default.GetString(bytes, 0, totalbytes)

@@ -641,6 +641,8 @@ ErrExit:
             Timer_Scroll.Enabled = False
             Distance_Scroll_Point = New Point(0, 0)
             Move_Count = 0
+            ' The grid panel takes the focus, so that N and F5 act on it.
+            pnl_ProgramMain.Focus()
 
             ScrollPt = e.Location
             pb_Program_Select()

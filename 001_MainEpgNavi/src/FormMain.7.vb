@@ -37,9 +37,11 @@ Partial Public Class FormMain
                 ColumnCount = dv_UserChannel.Count
             Else
                 ' The double-click comes with the mouse position, as MouseDown's does.
-                Current_Channel = dv_UserChannel.Item(CType(e, MouseEventArgs).X \ Channel_Width).Row.Item("CHANNEL_CODE")
+                ' It is kept until the channel tabs stand, as clearing the day tabs changes Current_Channel.
+                Dim Channel As String = dv_UserChannel.Item(CType(e, MouseEventArgs).X \ Channel_Width).Row.Item("CHANNEL_CODE")
                 Week_Mode = True
                 Create_ChannelTab()
+                Current_Channel = Channel
                 tab_Main.SelectTab(Current_Channel)
                 ColumnCount = cls_Config.cmb_GetEpgDays
             End If

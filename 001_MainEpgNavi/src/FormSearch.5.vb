@@ -645,8 +645,8 @@ Partial Public Class FormSearch
 
     ''' <summary>
     ''' Starts the act_epg (programme) or act_rec (reservation) plug-in NAME for the selected row
-    ''' with the guide's arguments: FILE= ID=, and for a reservation DATE=yyMMdd (its start day)
-    ''' CHANNEL= too.
+    ''' with the guide's arguments: FILE= ID=, and for a reservation DATE=yyMMdd (its start day, or
+    ''' for a weekly one today's broadcast day, as the guide's week view gives) CHANNEL= too.
     ''' </summary>
     Private Sub Run_Plugin(ByVal dgr As DataGridView, ByVal name As String)
         Try
@@ -655,7 +655,9 @@ Partial Public Class FormSearch
             If dgr Is dgr_Program Then
                 Process.Start(FormMain.Path_Plugin_ActEpg & name & ".exe", "FILE=" & row("FILE_NAME") & " ID=" & row("ID")).Dispose()
             Else
-                Process.Start(FormMain.Path_Plugin_ActRec & name & ".exe", "FILE=" & row("FILE_NAME") & " ID=" & row("ID") & " DATE=" & Strings.Right(row("START_DATE_Y"), 2) & row("START_DATE_M") & row("START_DATE_D") & " CHANNEL=" & row("CHANNEL_CODE")).Dispose()
+                Dim StartDay As String = Strings.Right(row("START_DATE_Y"), 2) & row("START_DATE_M") & row("START_DATE_D")
+                If StartDay = "" Then StartDay = Format(Now.AddDays(If(Now.Hour <= 4, -1, 0)), "yyMMdd")
+                Process.Start(FormMain.Path_Plugin_ActRec & name & ".exe", "FILE=" & row("FILE_NAME") & " ID=" & row("ID") & " DATE=" & StartDay & " CHANNEL=" & row("CHANNEL_CODE")).Dispose()
             End If
         Catch ex As Exception
             Write_Error("Run_Plugin", ex.Message)

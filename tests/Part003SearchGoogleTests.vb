@@ -5,12 +5,12 @@ Public Class Part003SearchGoogleTests
         Dim root = Harness.NewInstall()
         Harness.WriteData(Path.Combine(root, "data", "epg", "261215_test.dat"),
             "7,ch1.dat,NHK1,2026,12,15,21:00,21:54,ニュース７,,,ニュース,,,,,,,,",
-            "8,ch1.dat,NHK1,2026,12,15,22:00,22:45,クローズアップ,,,報道,,,,,,,,")
+            "8,ch1.dat,NHK1,2026,12,15,22:00,22:45,クローズアップ & B #1+2,,,報道,,,,,,,,")
         ' Mono's shell cannot open a URL here; the trace shows the call and its argument.
         Dim log = Harness.RunWith(Path.Combine(root, "plugin", "act_epg", "search_google.exe"), "Ui.CloseWindow",
             "--trace=M:System.Diagnostics.Process:Start", "FILE=261215_test.dat", "ID=8")
         Assert.Contains(log, Function(l) l.Contains("Process:Start (string,string)") AndAlso
-            l.Contains("http://www.google.com/search?&hl=ja&q=" & Uri.EscapeUriString("クローズアップ") & "]"))
+            l.Contains("http://www.google.com/search?&hl=ja&q=" & Uri.EscapeUriString("クローズアップ") & "%20%26%20B%20%231%2B2]"))
     End Sub
 
     <Fact>

@@ -11,7 +11,7 @@ Public Class Part006ReserveIepgTests
         CType(Ui.Field(f, "chk_Run"), CheckBox).Checked = True
         CType(Ui.Field(f, "rbo_ProgramPath"), RadioButton).Checked = True
         Ui.SetText(f, "txt_ProgramPath", Setting("PROGRAM"))
-        CType(Ui.Field(f, "chk_FileDelete"), CheckBox).Checked = False
+        CType(Ui.Field(f, "chk_FileDelete"), CheckBox).Checked = True
         CType(Ui.Field(f, "chk_EndTime1plus"), CheckBox).Checked = True
         Ui.Click(f, "btn_Save")
     End Sub
@@ -53,11 +53,11 @@ Public Class Part006ReserveIepgTests
         Dim log = Harness.Run(Path.Combine(root, "plugin", "act_epg", "RESERVE_IEPG.exe"), "Part006ReserveIepgTests.SaveSettings", "FILE=261215_test.dat", "ID=8")
         Assert.Contains("MSG 設定が見つかりませんでした: 最初に設定を行ってください。", log)
         Dim written = Path.Combine(outDir, "20261215_深夜の番組名がとても.tvpid")
-        Assert.True(File.Exists(written), String.Join(vbLf, log))
         Dim expected = "Content-type: application/x-tv-program-info; charset=shift_jis" & vbCrLf & "version: 1" & vbCrLf &
             "station: ＮＨＫ総合" & vbCrLf & "year: 2026" & vbCrLf & "month: 12" & vbCrLf & "date: 15" & vbCrLf &
             "start: 01:10" & vbCrLf & "end: 01:41" & vbCrLf & "program-title: 深夜の番組名がとても長いタイトル" & vbCrLf & vbCrLf & "副題" & vbCrLf & "詳細" & vbCrLf
-        Assert.Equal(expected, File.ReadAllText(written, Harness.Enc))
         Assert.Equal(expected, File.ReadAllText(Path.Combine(root, "received.txt"), Harness.Enc))
+        ' The file is deleted once the program has ended.
+        Assert.False(File.Exists(written), String.Join(vbLf, log))
     End Sub
 End Class

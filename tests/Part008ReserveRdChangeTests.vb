@@ -117,19 +117,22 @@ Public Class Part008ReserveRdChangeTests
         End Using
     End Sub
 
-    ''' <summary>Saves the genre as a preset, applies it after a change and deletes it.</summary>
+    ''' <summary>Saves the genre as a preset; the next start applies it after a change and deletes it.</summary>
     Public Shared Sub Presets(f As Form)
         f.BeginInvoke(New MethodInvoker(
             Sub()
                 Dim genre = CType(Ui.Field(f, "cmb_Genre"), ComboBox), setting = CType(Ui.Field(f, "cmb_Setting"), ComboBox)
-                genre.SelectedIndex = 5
-                setting.Text = "ドラマ"
-                Ui.Click(f, "btn_ConfigSetSave")
-                genre.SelectedIndex = 0
-                setting.SelectedIndex = -1
-                setting.SelectedIndex = 0
-                Ui.Log("APPLIED " & genre.Text)
-                Ui.Click(f, "btn_ConfigSetDel")
+                If setting.Items.Count = 0 Then
+                    genre.SelectedIndex = 5
+                    setting.Text = "ドラマ"
+                    Ui.Click(f, "btn_ConfigSetSave")
+                Else
+                    genre.SelectedIndex = 0
+                    setting.SelectedIndex = -1
+                    setting.SelectedIndex = 0
+                    Ui.Log("APPLIED " & genre.Text)
+                    Ui.Click(f, "btn_ConfigSetDel")
+                End If
                 f.Close()
             End Sub))
     End Sub
@@ -138,8 +141,8 @@ Public Class Part008ReserveRdChangeTests
     Public Sub Presets_SaveApplyAndDelete()
         Using rec As New Harness.Recorder(Seed)
             Dim root = Install(rec)
+            Assert.Contains("MSG 完了: 追加しました", Change(root, "Presets"))
             Dim log = Change(root, "Presets")
-            Assert.Contains("MSG 完了: 追加しました", log)
             Assert.Contains("APPLIED ____ ドラマ全般", log)
             Assert.Contains("MSG 完了: 削除しました", log)
             Dim dir = Path.Combine(root, "plugin", "act_rec")

@@ -85,9 +85,9 @@ Public Class ClassMain
             '----------------------------------------------------
             'Googleの検索に[TITLE]をセット
             Dim Prog_Title = dv_Program(0).Row("TITLE")
-            ' EscapeUriString turns the Japanese title into UTF-8 percent escapes; hl=ja sets the
-            ' result page language.
-            Dim Google_Seach_URL As String = "http://www.google.com/search?&hl=ja" & "&q=" & System.Uri.EscapeUriString(CStr(Prog_Title))
+            ' EscapeDataString turns the title into UTF-8 percent escapes, & # + included, so it
+            ' stays one query value; hl=ja sets the result page language.
+            Dim Google_Seach_URL As String = "http://www.google.com/search?&hl=ja" & "&q=" & System.Uri.EscapeDataString(CStr(Prog_Title))
             '----------------------------------------------------
 
             System.Diagnostics.Process.Start(Google_Seach_URL, "")

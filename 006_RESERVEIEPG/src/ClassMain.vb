@@ -285,12 +285,13 @@ Partial Class ClassMain
                 ' through its shell association.
                 If cls.Run_Program2 Then
                     If IO.File.Exists(cls.Run_Program_Path) Then
-                        ' The path is quoted when it has spaces so the program receives it as one
-                        ' argument.
+                        ' The argument is quoted when the path has spaces so the program receives it
+                        ' as one argument; the file's own name stays for the delete below.
+                        Dim Argument As String = OutPutFileName
                         If InStr(OutPutFileName, " ") > 0 Then
-                            OutPutFileName = """" & OutPutFileName & """"
+                            Argument = """" & OutPutFileName & """"
                         End If
-                        p = System.Diagnostics.Process.Start(cls.Run_Program_Path, OutPutFileName)
+                        p = System.Diagnostics.Process.Start(cls.Run_Program_Path, Argument)
                     Else
                         p = System.Diagnostics.Process.Start(OutPutFileName, "")
                     End If

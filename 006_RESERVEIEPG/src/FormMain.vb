@@ -125,7 +125,7 @@ Public Class FormMain
             ' Both checks run before any setting is copied, so a rejected entry leaves
             ' ClassMain.cls unchanged.
             If Me.txt_FileExtention.Text.Trim = "" Then
-                MessageBox.Show("RDのIPアドレスは必須です", "必須入力", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                MessageBox.Show("iEPGファイルの拡張子は必須です", "必須入力", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                 Me.txt_FileExtention.Focus()
                 Exit Sub
             ElseIf Me.rbo_ProgramPath.Checked AndAlso Me.txt_ProgramPath.Text.Trim = "" Then

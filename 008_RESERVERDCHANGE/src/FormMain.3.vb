@@ -23,6 +23,14 @@ Partial Public Class FormMain
             Me.cls_Config = ClassMain.cls_Config
 
             FormMain.dv_Setting = Read_dv_Setting()
+            ' The saved presets are offered as save and delete offer them.
+            If Not FormMain.dv_Setting Is Nothing Then
+                For i As Integer = 0 To FormMain.dv_Setting.Count - 1
+                    If FormMain.dv_Setting(i)("SET_NAME").ToString.Trim <> "" Then
+                        cmb_Setting.Items.Add(FormMain.dv_Setting(i)("SET_NAME"))
+                    End If
+                Next
+            End If
 
             Dim tmp_filename1 As String = ClassMain.GetAssmblyDirecrtory() + "\" + System.IO.Path.GetFileNameWithoutExtension(Application.ExecutablePath) + ".ChannelConvert"
             Dim tmp_read1 As String = ""

@@ -656,7 +656,7 @@ Partial Public Class FormSearch
                 Process.Start(FormMain.Path_Plugin_ActEpg & name & ".exe", "FILE=" & row("FILE_NAME") & " ID=" & row("ID")).Dispose()
             Else
                 Dim StartDay As String = Strings.Right(row("START_DATE_Y"), 2) & row("START_DATE_M") & row("START_DATE_D")
-                If StartDay = "" Then StartDay = Format(Now.AddDays(If(Now.Hour <= 4, -1, 0)), "yyMMdd")
+                If StartDay = "" Then StartDay = Format(Now.AddHours(-5), "yyMMdd")
                 Process.Start(FormMain.Path_Plugin_ActRec & name & ".exe", "FILE=" & row("FILE_NAME") & " ID=" & row("ID") & " DATE=" & StartDay & " CHANNEL=" & row("CHANNEL_CODE")).Dispose()
             End If
         Catch ex As Exception

@@ -202,6 +202,9 @@ Class ClassMain
                     If e_hour >= 0 And e_hour <= 4 Then
                         e_hour = e_hour + 24
                     End If
+                    If e_hour * 60 + e_min < s_hour * 60 + s_min Then
+                        e_hour = e_hour + 24
+                    End If
                     term_hour = (e_hour * 60 + e_min - (s_hour * 60 + s_min)) \ 60
                     term_min = (e_hour * 60 + e_min - (s_hour * 60 + s_min)) Mod 60
                     If term_hour > 0 Then
@@ -790,7 +793,7 @@ Class ClassMain
             End If
             dv = New DataView(dt)
         Catch ex As Exception
-
+            Write_Error("Read_dv_Program", ex.Message)
         End Try
 
         Return dv
@@ -1251,6 +1254,7 @@ Class ClassMain
                 If httpWebResp.StatusCode = System.Net.HttpStatusCode.OK Or httpWebResp.StatusCode = System.Net.HttpStatusCode.Unauthorized Then
                     Net_Check = True
                 End If
+                httpWebResp.Close()
             End If
         Finally
             If Not (httpRes Is Nothing) Then

@@ -96,7 +96,7 @@ Partial Class FormChase
         Me.txt_Channel.ReadOnly = True
         Me.txt_Channel.Size = New System.Drawing.Size(155, 20)
         Me.txt_Channel.StateNormal.Back.Color1 = System.Drawing.Color.AliceBlue
-        Me.txt_Channel.StateNormal.Content.Color1 = System.Drawing.Color.AliceBlue
+        Me.txt_Channel.StateNormal.Content.Color1 = System.Drawing.Color.Black
         Me.txt_Channel.TabIndex = 4
         '
         'lbl_Channel1

@@ -87,10 +87,9 @@ Partial Public Class FormConfig
                 .Text = cls_Config.fnt_Time
             End With
             chk_TimeBold.Checked = cls_Config.chk_TimeBold
-            ' No range check here, unlike the window and tooltip values below: a saved size
-            ' outside the control's Minimum..Maximum throws ArgumentOutOfRangeException, which
-            ' jumps to the Catch and leaves every later control unfilled.
-            nud_Time.Value = cls_Config.nud_Time
+            ' A saved size outside the control's Minimum..Maximum is clamped to the nearest limit,
+            ' so the control is never given a value it would reject.
+            nud_Time.Value = Math.Max(nud_Time.Minimum, Math.Min(nud_Time.Maximum, CDec(cls_Config.nud_Time)))
             cbtn_Time.SelectedColor = ClassMain.Get_Color(cls_Config.cbtn_Time, Color.Black)
 
             With fnt_Title

@@ -233,6 +233,8 @@ Public Class Part001ConfigSearchTests
         Assert.Equal({"FORM FormMain: EpgNavi", "FORM FormStartup: EpgNavi 初回起動", "FORM FormConfig: 設定",
                       "MSG 入力チェック: 表示チャンネルがひとつもありません。1つ以上設定してください",
                       "MSG 入力チェック: 番組取得プラグインはひとつ以上チェックしてください", "EXIT 0"}, log.Where(Function(l) Not l.StartsWith("ERR ")))
+        ' The refused and then cancelled channel is not kept.
+        Assert.Equal("", File.ReadAllText(Path.Combine(root, "user_channel.dat")))
     End Sub
 
     Private Shared Sub LogTitles(f As Form, what As String)

@@ -259,6 +259,13 @@ Partial Public Class FormConfig
                 Exit Sub
             End If
 
+            '番組取得プラグインは最低1つ以上チェックする
+            If clb_GetEpg.CheckedIndices.Count = 0 Then
+                MessageBox.Show("番組取得プラグインはひとつ以上チェックしてください", "入力チェック", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
+                tab_Config.SelectedIndex = 1
+                Exit Sub
+            End If
+
             ' Deleting first makes the append-mode writer below start a fresh file.
             If File.Exists(FormMain.Path_User_Channel) Then File.Delete(FormMain.Path_User_Channel)
             '表示チャンネルは別管理
@@ -269,13 +276,6 @@ Partial Public Class FormConfig
                     SW_Channel.WriteLine(CStr(i) & "," & CType(lib_UserChannel.Items(i), ChannelList).Value)
                 Next
             End Using
-
-            '番組取得プラグインは最低1つ以上チェックする
-            If clb_GetEpg.CheckedIndices.Count = 0 Then
-                MessageBox.Show("番組取得プラグインはひとつ以上チェックしてください", "入力チェック", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
-                tab_Config.SelectedIndex = 1
-                Exit Sub
-            End If
 
             Txt_Get = ""
             For i As Integer = 0 To clb_GetEpg.CheckedIndices.Count - 1

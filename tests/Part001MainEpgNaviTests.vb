@@ -494,6 +494,7 @@ Public Class Part001MainEpgNaviTests
                 Later(f, Sub()
                              Ui.Click(f, "mnu_Config")
                              Ui.Log("GRID " & Hex(CType(Ui.Field(f, "img_Program"), Drawing.Bitmap).GetPixel(100, Y(10, 0)).ToArgb()))
+                             Ui.Log("BOXES " & String.Join(" ", Grid(f).Controls.Cast(Of Control).Where(Function(c) c.Name <> "").Select(Function(c) c.Name & "@" & c.Left)))
                              Ui.Click(f, "mnu_Version")
                              f.Close()
                          End Sub)
@@ -507,13 +508,15 @@ Public Class Part001MainEpgNaviTests
         End Select
     End Sub
 
-    ''' <summary>Settings saved from the menu leave the guide drawn on its new canvas.</summary>
+    ''' <summary>Settings saved from the menu leave the guide and its reservations drawn on its new canvas.</summary>
     <Fact>
     Public Sub Windows_SearchListSettingsAndVersionOpen()
         Dim root = Install("<Plugin_GetEpg>Get_RdStyle.exe</Plugin_GetEpg>")
+        ' A reservation on a channel the guide doesn't show is placed by its programme's title.
+        Harness.WriteData(Path.Combine(root, "data", "rec", "rec2.dat"), "201,BS1," & D(0, "yyyy,MM,dd") & ",,,,,06:00,07:00,朝のドラマ,,,FF8000,R1,,,True,")
         Dim log = Harness.Run(Path.Combine(root, "EpgNavi.exe"), "Part001MainEpgNaviTests.OtherWindows")
         Assert.Equal({"FORM FormMain: EpgNavi", "FORM FormSearch: 一覧検索", "FORM FormConfig: 設定", "MSG 設定保存: 正常に保存しました。", "GRID FFFFDDEE",
-                      "FORM FormVersion: EpgNavi バージョン情報", "VERSION ver.1.0.0 (0)", "EXIT 0"},
+                      "BOXES rec2.dat:201@0 rec1.dat:101@109", "FORM FormVersion: EpgNavi バージョン情報", "VERSION ver.1.0.0 (0)", "EXIT 0"},
                      log.Where(Function(l) Not l.StartsWith("ERR ")).ToArray())
     End Sub
 

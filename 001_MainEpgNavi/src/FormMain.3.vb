@@ -64,6 +64,7 @@ Partial Public Class FormMain
             dv_UserChannel = Read_dv_UserChannel(Path_User_Channel)
             dv_UserChannel.Sort = "SORT" '遅いので設定変更時のみ
             ary_ChannelCode.Clear()
+            hash_ChannelName.Clear()
             For i = 0 To dv_UserChannel.Count - 1
                 ' A channel code listed twice keeps only its first row. ary_ChannelCode therefore
                 ' follows the SORT order without duplicates.
@@ -106,6 +107,7 @@ Partial Public Class FormMain
             End If
             ' Old canvases are removed before a new PictureBox is added, so the panel holds only
             ' one.
+            If pb_Program IsNot Nothing Then pb_Program.Dispose()
             pnl_ProgramMain.Controls.Clear()
 
             pb_Program = New PictureBox
@@ -124,9 +126,11 @@ Partial Public Class FormMain
             AddHandler pb_Program.DoubleClick, AddressOf pb_Program_DoubleClick
             AddHandler pb_Program.MouseLeave, AddressOf pb_Program_MouseLeave
             AddHandler pb_Program.MouseHover, AddressOf pb_Program_MouseHover
+            RemoveHandler Me.MouseWheel, AddressOf frm_Main_MouseWheel
             AddHandler Me.MouseWheel, AddressOf frm_Main_MouseWheel
 
             '背景イメージ作成
+            If img_Program IsNot Nothing Then img_Program.Dispose()
             img_Program = _
                 New Bitmap(dv_UserChannel.Count * Channel_Width - dv_UserChannel.Count + 2, OneHour_Height * 24)
 
@@ -220,10 +224,12 @@ Partial Public Class FormMain
             ' Settings are saved, and old files deleted, only after InitConfig has finished and
             ' only when the size is to be remembered.
             If FormLoad_Flag = False And cls_Config.rbo_WindowSizeRecord = True Then
-                cls_Config.nud_WindowSizeWidth = Me.Width
-                cls_Config.nud_WindowSizeHeight = Me.Height
+                Dim bnd As Rectangle = Me.Bounds
+                If Me.WindowState = FormWindowState.Minimized Then bnd = Me.RestoreBounds
+                cls_Config.nud_WindowSizeWidth = bnd.Width
+                cls_Config.nud_WindowSizeHeight = bnd.Height
                 ' Only Maximized is recorded as True. For any other state, the current size and
-                ' location are stored.
+                ' location are stored, or the restored ones when minimized.
                 Select Case Me.WindowState
                     Case FormWindowState.Maximized
                         cls_Config.bln_WindowState = True 'TRUE
@@ -231,8 +237,8 @@ Partial Public Class FormMain
                         cls_Config.bln_WindowState = False ' FALSE
                 End Select
 
-                cls_Config.int_WindowLocate_x = Me.Location.X
-                cls_Config.int_WindowLocate_y = Me.Location.Y
+                cls_Config.int_WindowLocate_x = bnd.X
+                cls_Config.int_WindowLocate_y = bnd.Y
 
                 '設定保存
                 '処理にＸｍｌシリアライズ・デシリアライズを採用
@@ -588,6 +594,7 @@ Partial Public Class FormMain
             m_TabPageCount = 0
 
             If dv_UserChannel.Count = 0 Then
+                ResumeLayout(False)
                 Exit Sub
             End If
 

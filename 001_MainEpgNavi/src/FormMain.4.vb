@@ -48,6 +48,11 @@ Partial Public Class FormMain
             sf.LineAlignment = StringAlignment.Center   '縦位置
             'pbに追加してある既存のコントロールをすべて消す
             pnl_ColumnHeader.Controls.Clear()
+            If pb_ColumnHeader IsNot Nothing Then
+                Dim oldImage As Image = pb_ColumnHeader.Image
+                pb_ColumnHeader.Dispose()
+                If oldImage IsNot Nothing Then oldImage.Dispose()
+            End If
             '番組表のpictureBoxを作成し、プロパティを設定する
             pb_ColumnHeader = New PictureBox
             pnl_ColumnHeader.Controls.Add(pb_ColumnHeader)
@@ -162,6 +167,11 @@ Partial Public Class FormMain
             sf.LineAlignment = StringAlignment.Center           '縦位置
             'pbに追加してある既存のコントロールをすべて消す
             pnl_RowHeader.Controls.Clear()
+            If pb_RowHeader IsNot Nothing Then
+                Dim oldImage As Image = pb_RowHeader.Image
+                pb_RowHeader.Dispose()
+                If oldImage IsNot Nothing Then oldImage.Dispose()
+            End If
             '番組表のpictureBoxを作成し、プロパティを設定する
             pb_RowHeader = New PictureBox
             pnl_RowHeader.Controls.Add(pb_RowHeader)
@@ -479,6 +489,9 @@ Partial Public Class FormMain
             If ary_SearchHit > 0 Then ToolStripStatusLabel1.Text = "検索結果：" & ary_SearchHit.ToString & "件"
         Catch ex As Exception
             Write_Error("Draw_Program", ex.Message)
+        Finally
+            If g IsNot Nothing Then g.Dispose()
+            If Icon_Bitmap IsNot Nothing Then Icon_Bitmap.Dispose()
         End Try
     End Sub
 

@@ -30,6 +30,10 @@ Partial Public Class FormMain
 
             If IsNothing(pb_TimeLine) = False Then
                 pb_TimeLine.Controls.Clear()
+                pb_Program.Controls.Remove(pb_TimeLine)
+                Dim Old_Image As Image = pb_TimeLine.Image
+                pb_TimeLine.Dispose()
+                If Old_Image IsNot Nothing Then Old_Image.Dispose()
             End If
 
             Dim Time_Position As Integer = ClassMain.time_cal(Now.Hour, Now.Minute, 0)

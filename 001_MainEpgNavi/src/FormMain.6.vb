@@ -169,7 +169,7 @@ Partial Public Class FormMain
 
                 End If
 
-                dv_TodayProgram.RowFilter = ""
+                dv_TodayReserved.RowFilter = ""
 
             End If
 
@@ -199,7 +199,7 @@ Partial Public Class FormMain
 
                 End If
 
-                dv_TodayProgram.RowFilter = ""
+                dv_TodayReserved.RowFilter = ""
 
             End If
 
@@ -450,7 +450,10 @@ ErrExit:
 
                         ' This pen erases this frame on the next selection, so it takes the
                         ' programme's genre colour.
-                        If dv_Program.Item(i).Row.Item("GENRE") <> "" Then pen_BeforeSelect = New Pen(ClassMain.Get_Color(hash_Genre(dv_Program.Item(i).Row.Item("GENRE")), Color.White), 2)
+                        If dv_Program.Item(i).Row.Item("GENRE") <> "" Then
+                            If pen_BeforeSelect IsNot Nothing Then pen_BeforeSelect.Dispose()
+                            pen_BeforeSelect = New Pen(ClassMain.Get_Color(hash_Genre(dv_Program.Item(i).Row.Item("GENRE")), Color.White), 2)
+                        End If
 
                         '選択。枠線を引く
                         CurrentChannel = ScrollPt.X \ (Channel_Width - 1)

@@ -285,6 +285,7 @@ Partial Public Class FormMain
                 frm_Notify.Show()
 
                 dv_Program.RowFilter = ""
+                dv_TodayProgram.RowFilter = ""
             End If
         Catch ex As Exception
             Write_Error("NotifyIcon_Click", ex.Message)
@@ -435,7 +436,8 @@ Partial Public Class FormMain
             ' Invoke runs the finish step on the UI thread and blocks until it returns.
             Invoke(dlg_DownFinish)
         Catch ex As Exception
-
+            Down_Thread = Nothing
+            Write_Error("mnu_GetEpg_Auto_Thread", ex.Message)
         End Try
 
     End Sub

@@ -389,12 +389,18 @@ Public Class Part001MainEpgNaviTests
     Public Shared Sub ActOnProgramme(f As Form)
         Press(f, MouseButtons.Right, 160, Y(13, 0))
         CType(Ui.Field(f, "cms_Program"), ContextMenuStrip).Items(0).PerformClick()
-        WhenDone(Function() Status(f).Contains("レコーダー情報取得完了"), Sub() f.Close())
+        ' Then a double-click on it runs the plug-in chosen for that.
+        WhenDone(Function() Status(f).Contains("レコーダー情報取得完了"),
+                 Sub()
+                     Press(f, MouseButtons.Left, 160, Y(13, 0))
+                     Ui.Invoke(f, "pb_Program_DoubleClick", Grid(f), EventArgs.Empty)
+                     WhenDone(Function() Ui.Field(f, "ActEpg_Thread") Is Nothing, Sub() f.Close())
+                 End Sub)
     End Sub
 
     <Fact>
     Public Sub ActEpg_RunsOnTheProgrammeThenRefetchesAndRedraws()
-        Dim root = Install("<chk_ActEpgGetRec>true</chk_ActEpgGetRec><Plugin_ActEpg>ActE.exe</Plugin_ActEpg><Plugin_GetRec>RecA.exe</Plugin_GetRec>")
+        Dim root = Install("<chk_ActEpgGetRec>true</chk_ActEpgGetRec><cmb_ProgramClick>ActE</cmb_ProgramClick><Plugin_ActEpg>ActE.exe</Plugin_ActEpg><Plugin_GetRec>RecA.exe</Plugin_GetRec>")
         ' The act_epg plug-in is a managed exe whose Comments name a reservation interface (Tests.exe).
         Dim act = Path.Combine(root, "plugin", "act_epg")
         Directory.CreateDirectory(act)
@@ -403,7 +409,7 @@ Public Class Part001MainEpgNaviTests
         File.WriteAllText(Path.Combine(act, "ActE.reload"), "")
         Plugin(root, "get_rec", "RecA")
         Dim log = Harness.RunWith(Path.Combine(root, "EpgNavi.exe"), "Part001MainEpgNaviTests.ActOnProgramme", "--trace=M:System.Diagnostics.Process:Start")
-        Assert.Contains(log, Function(l) l.Contains("Process:Start (string,string)") AndAlso l.Contains("ActE.exe]") AndAlso l.Contains("FILE=" & D(0, "yyMMdd") & "_t.dat ID=3]"))
+        Assert.Equal(2, log.Where(Function(l) l.Contains("Process:Start (string,string)") AndAlso l.Contains("ActE.exe]") AndAlso l.Contains("FILE=" & D(0, "yyMMdd") & "_t.dat ID=3]")).Count())
         Assert.Equal("RecA EpgNavi" & vbLf, Calls(root))
         Assert.False(File.Exists(Path.Combine(act, "ActE.reget")) OrElse File.Exists(Path.Combine(act, "ActE.reload")))
     End Sub

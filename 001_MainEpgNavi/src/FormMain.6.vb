@@ -600,10 +600,10 @@ ErrExit:
         If cls_Config.cmb_ProgramClick = "" Or _
             cls_Config.cmb_ProgramClick = "何もしない" Then
         Else
-            CurrentMenu = cls_Config.cmb_ProgramClick
             ' A new thread starts only while ActEpg_Thread is Nothing, so a double-click while it
             ' is set has no effect.
             If ActEpg_Thread Is Nothing Then
+                ActEpg_MenuName = cls_Config.cmb_ProgramClick
                 ActEpg_Thread = New Thread(AddressOf mnu_ActEpg_Auto_Thread)
                 ActEpg_Thread.IsBackground = True
                 ActEpg_Thread.Start()
@@ -624,9 +624,9 @@ ErrExit:
         If cls_Config.cmb_ReservedClick = "" Or _
             cls_Config.cmb_ReservedClick = "何もしない" Then
         Else
-            CurrentMenu = cls_Config.cmb_ReservedClick
             ' A new thread starts only while ActRec_Thread is Nothing.
             If ActRec_Thread Is Nothing Then
+                ActRec_MenuName = cls_Config.cmb_ReservedClick
                 ActRec_Thread = New Thread(AddressOf mnu_ActRec_Auto_Thread)
                 ActRec_Thread.IsBackground = True
                 ActRec_Thread.Start()

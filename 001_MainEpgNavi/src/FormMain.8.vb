@@ -41,16 +41,18 @@ Partial Public Class FormMain
     '* 
     '* 返り値     : なし
     '******************************************************************************
+    Private ActEpg_MenuName As String = ""
+
     Private Sub mnu_ActEpg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
             Dim menu As ToolStripMenuItem = DirectCast(sender, ToolStripMenuItem)
-            ' The worker thread and the finish routine both read CurrentMenu to build the plugin
-            ' paths. The finish routine resets it to an empty string.
-            CurrentMenu = menu.Name
 
             ' Only one EPG plugin thread runs at a time. A click while ActEpg_Thread is still set
             ' starts nothing.
             If ActEpg_Thread Is Nothing Then
+                ' The worker thread and the finish routine both read ActEpg_MenuName to build the
+                ' plugin paths. The finish routine resets it to an empty string.
+                ActEpg_MenuName = menu.Name
                 'スレッドオブジェクトを作成する
                 ActEpg_Thread = New System.Threading.Thread(AddressOf mnu_ActEpg_Auto_Thread)
                 ' A background thread does not keep the process alive when the main form closes,
@@ -67,8 +69,8 @@ Partial Public Class FormMain
 
     Private Sub mnu_ActEpg_Auto_Thread()
         Try
-            If File.Exists(Path_Plugin_ActEpg & CurrentMenu & ".exe") Then
-                Dim myProcess As Process = Process.Start(Path_Plugin_ActEpg & CurrentMenu & ".exe", "FILE=" & CurrentFile & " ID=" & CurrentID)
+            If File.Exists(Path_Plugin_ActEpg & ActEpg_MenuName & ".exe") Then
+                Dim myProcess As Process = Process.Start(Path_Plugin_ActEpg & ActEpg_MenuName & ".exe", "FILE=" & CurrentFile & " ID=" & CurrentID)
                 ' WaitForExit blocks only this worker thread. The finish routine therefore runs
                 ' after the plugin has exited and written any flag files.
                 myProcess.WaitForExit()     ' プロセスの終了を待つ
@@ -84,7 +86,7 @@ Partial Public Class FormMain
             ' When an exception occurs the finish delegate is never invoked. The thread reference
             ' and menu name are cleared here so the menu can be used again.
             ActEpg_Thread = Nothing
-            CurrentMenu = ""
+            ActEpg_MenuName = ""
             Write_Error("mnu_ActEpg_Auto_Thread", ex.Message)
         End Try
     End Sub
@@ -94,17 +96,17 @@ Partial Public Class FormMain
 
         Try
             If cls_Config.chk_ActEpgGetRec Then
-                If File.Exists(Path_Plugin_ActEpg & CurrentMenu & ".reget") Then
+                If File.Exists(Path_Plugin_ActEpg & ActEpg_MenuName & ".reget") Then
                     ' The .reget file is a flag left by the plugin. Only its first line is read,
                     ' as code page 932 (Shift_JIS), and it names the recorder menu item to use.
-                    Using sr As New StreamReader(Path_Plugin_ActEpg & CurrentMenu & ".reget", System.Text.Encoding.GetEncoding(932))
+                    Using sr As New StreamReader(Path_Plugin_ActEpg & ActEpg_MenuName & ".reget", System.Text.Encoding.GetEncoding(932))
                         While sr.Peek() > -1
                             SelectedRecMenuItemName = sr.ReadLine
                             Exit While
                         End While
                     End Using
 
-                    vInfo = FileVersionInfo.GetVersionInfo(Path_Plugin_ActEpg & CurrentMenu & ".exe")
+                    vInfo = FileVersionInfo.GetVersionInfo(Path_Plugin_ActEpg & ActEpg_MenuName & ".exe")
 
                     ' Reservations are re-fetched only when the plugin's version-info Comments
                     ' contain both words. InStr returns 0 for a missing or empty Comments, so
@@ -117,24 +119,24 @@ Partial Public Class FormMain
 
                     ' The flag file is deleted after handling so the next run of the same plugin
                     ' does not act on it again.
-                    File.Delete(Path_Plugin_ActEpg & CurrentMenu & ".reget")
+                    File.Delete(Path_Plugin_ActEpg & ActEpg_MenuName & ".reget")
 
                 End If
             End If
 
             ' A .reload flag from the plugin triggers a redraw of the grid. The flag is deleted
             ' only after the redraw succeeds.
-            If File.Exists(Path_Plugin_ActEpg & CurrentMenu & ".reload") Then
+            If File.Exists(Path_Plugin_ActEpg & ActEpg_MenuName & ".reload") Then
                 '更新
                 ReDraw_Program()
-                File.Delete(Path_Plugin_ActEpg & CurrentMenu & ".reload")
+                File.Delete(Path_Plugin_ActEpg & ActEpg_MenuName & ".reload")
             End If
 
         Catch ex As Exception
             Write_Error("ActEpgFinishDelegate", ex.Message)
         Finally
             ActEpg_Thread = Nothing
-            CurrentMenu = ""
+            ActEpg_MenuName = ""
         End Try
     End Sub
 #End Region
@@ -147,15 +149,17 @@ Partial Public Class FormMain
     '* 
     '* 返り値     : なし
     '******************************************************************************
+    Private ActRec_MenuName As String = ""
+
     Private Sub mnu_ActRec_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
             Dim menu As ToolStripMenuItem = DirectCast(sender, ToolStripMenuItem)
-            CurrentMenu = menu.Name
 
 
             ' Only one reservation plugin thread runs at a time. A click while ActRec_Thread is
             ' set starts nothing.
             If ActRec_Thread Is Nothing Then
+                ActRec_MenuName = menu.Name
                 'スレッドオブジェクトを作成する
                 ActRec_Thread = New System.Threading.Thread(AddressOf mnu_ActRec_Auto_Thread)
                 ActRec_Thread.IsBackground = True
@@ -170,7 +174,7 @@ Partial Public Class FormMain
 
     Private Sub mnu_ActRec_Auto_Thread()
         Try
-            If File.Exists(Path_Plugin_ActRec & CurrentMenu & ".exe") Then
+            If File.Exists(Path_Plugin_ActRec & ActRec_MenuName & ".exe") Then
                 Dim myProcess As Process
                 Dim chk_Date As String = ""
                 Dim chk_Channel As String = ""
@@ -199,7 +203,7 @@ Partial Public Class FormMain
 
                 ' The reserved block's Name must have the form "file:id". Without a colon, index
                 ' (1) throws, and the plugin is not started.
-                myProcess = Process.Start(Path_Plugin_ActRec & CurrentMenu & ".exe", "FILE=" & pb_CurrentReserved.Name.Split(CChar(":"))(0) & " ID=" & pb_CurrentReserved.Name.Split(CChar(":"))(1) & " DATE=" & chk_Date & " CHANNEL=" & chk_Channel)
+                myProcess = Process.Start(Path_Plugin_ActRec & ActRec_MenuName & ".exe", "FILE=" & pb_CurrentReserved.Name.Split(CChar(":"))(0) & " ID=" & pb_CurrentReserved.Name.Split(CChar(":"))(1) & " DATE=" & chk_Date & " CHANNEL=" & chk_Channel)
                 myProcess.WaitForExit()     ' プロセスの終了を待つ
                 myProcess.Close()           ' プロセスの終了
                 myProcess.Dispose()         ' リソースを解放する
@@ -210,7 +214,7 @@ Partial Public Class FormMain
         Catch ex As Exception
             ' The finish delegate is skipped on error, so the state is reset here instead.
             ActRec_Thread = Nothing
-            CurrentMenu = ""
+            ActRec_MenuName = ""
             Write_Error("mnu_ActRec_Auto_Thread", ex.Message)
         End Try
     End Sub
@@ -220,8 +224,8 @@ Partial Public Class FormMain
 
         Try
             If cls_Config.chk_ActEpgGetRec Then
-                If File.Exists(Path_Plugin_ActRec & CurrentMenu & ".reget") Then
-                    Using sr As New StreamReader(Path_Plugin_ActRec & CurrentMenu & ".reget", System.Text.Encoding.GetEncoding(932))
+                If File.Exists(Path_Plugin_ActRec & ActRec_MenuName & ".reget") Then
+                    Using sr As New StreamReader(Path_Plugin_ActRec & ActRec_MenuName & ".reget", System.Text.Encoding.GetEncoding(932))
                         While sr.Peek() > -1
                             SelectedRecMenuItemName = sr.ReadLine
                             Exit While
@@ -230,30 +234,30 @@ Partial Public Class FormMain
 
                     ' This second check on the .reget file repeats the one above. The file is only
                     ' deleted when it still exists after reading.
-                    If File.Exists(Path_Plugin_ActRec & CurrentMenu & ".reget") Then
-                        vInfo = FileVersionInfo.GetVersionInfo(Path_Plugin_ActRec & CurrentMenu & ".exe")
+                    If File.Exists(Path_Plugin_ActRec & ActRec_MenuName & ".reget") Then
+                        vInfo = FileVersionInfo.GetVersionInfo(Path_Plugin_ActRec & ActRec_MenuName & ".exe")
 
                         If InStr(vInfo.Comments, "予約", CompareMethod.Binary) > 0 And InStr(vInfo.Comments, "インターフェース", CompareMethod.Binary) > 0 Then
                             '予約取得実行
                             GetRec_Auto_Click()
                         End If
 
-                        File.Delete(Path_Plugin_ActRec & CurrentMenu & ".reget")
+                        File.Delete(Path_Plugin_ActRec & ActRec_MenuName & ".reget")
                     End If
 
                 End If
             End If
 
-            If File.Exists(Path_Plugin_ActRec & CurrentMenu & ".reload") Then
+            If File.Exists(Path_Plugin_ActRec & ActRec_MenuName & ".reload") Then
                 'EPG再読み込み
                 ReDraw_Program()
-                File.Delete(Path_Plugin_ActRec & CurrentMenu & ".reload")
+                File.Delete(Path_Plugin_ActRec & ActRec_MenuName & ".reload")
             End If
         Catch ex As Exception
             Write_Error("ActRecFinishDelegate", ex.Message)
         Finally
             ActRec_Thread = Nothing
-            CurrentMenu = ""
+            ActRec_MenuName = ""
         End Try
     End Sub
 #End Region
@@ -523,6 +527,7 @@ Partial Public Class FormMain
 
                 pnl_ProgramMain.Controls.Clear()
 
+                If pb_Program IsNot Nothing Then pb_Program.Dispose()
                 pb_Program = New PictureBox
                 pnl_ProgramMain.Controls.Add(pb_Program)
                 pb_Program.Location = New Point(0, 0)
@@ -538,6 +543,7 @@ Partial Public Class FormMain
                 AddHandler pb_Program.MouseLeave, AddressOf Me.pb_Program_MouseLeave
                 AddHandler pb_Program.MouseHover, AddressOf Me.pb_Program_MouseHover
 
+                If img_Program IsNot Nothing Then img_Program.Dispose()
                 img_Program = New Bitmap(dv_UserChannel.Count * Channel_Width - dv_UserChannel.Count + 2, OneHour_Height * 24)
 
                 ReDraw_Program()

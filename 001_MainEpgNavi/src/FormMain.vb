@@ -119,7 +119,6 @@ Partial Public Class FormMain
     Dim Currenthour_start As String
     Dim CurrentTitle As String
     Dim CurrentFile As String
-    Dim CurrentMenu As String
     Dim CurrentDay As String
     Dim Current_Channel As String
     Dim Current_Date As String

@@ -38,6 +38,9 @@ Partial Public Class FormMain
                 Week_Mode = False
                 Create_Tab()
                 Me.pnl_ProgramMain.Controls.Clear()
+                If pb_Program IsNot Nothing Then
+                    pb_Program.Dispose()
+                End If
                 pb_Program = New PictureBox
                 Me.pnl_ProgramMain.Controls.Add(pb_Program)
                 pb_Program.Location = New Point(0, 0)
@@ -53,6 +56,9 @@ Partial Public Class FormMain
                 AddHandler pb_Program.MouseLeave, AddressOf pb_Program_MouseLeave
                 AddHandler pb_Program.MouseHover, AddressOf pb_Program_MouseHover
                 'ただ描画だけ行う
+                If img_Program IsNot Nothing Then
+                    img_Program.Dispose()
+                End If
                 img_Program = New Bitmap(dv_UserChannel.Count * Channel_Width - dv_UserChannel.Count + 2, OneHour_Height * 24)
                 ReDraw_Program()
             End If
@@ -354,7 +360,7 @@ Partial Public Class FormMain
             listener = New System.Net.Sockets.TcpListener(point)
             listener.Start()
             ' AcceptTcpClient blocks, so this loop holds its thread until an exception ends it,
-            ' and that exception is swallowed.
+            ' and that exception is logged.
             While (True)
                 ' Each accepted connection replaces client before its own thread is started.
                 client = listener.AcceptTcpClient()
@@ -363,6 +369,7 @@ Partial Public Class FormMain
                 thread.Start()
             End While
         Catch ex As Exception
+            Write_Error("Server", ex.Message)
         End Try
     End Sub
 

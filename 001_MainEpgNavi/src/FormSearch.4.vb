@@ -278,12 +278,12 @@ Partial Public Class FormSearch
                         Keyword_String &= "DETAIL LIKE '%" & StrConv(cmb_Keyword.Text, VbStrConv.Wide, 1041) & "%'"
                     End If
 
-                    If SQL_String <> "" Then
+                    If SQL_String <> "" AndAlso Keyword_String <> "" Then
                         ' Parentheses keep the OR-joined keyword terms together. AND binds tighter
                         ' than OR, so without them a subtitle or detail hit would pass whatever
                         ' date, time or genre was chosen.
                         SQL_String &= " AND (" & Keyword_String & ")"
-                    Else
+                    ElseIf Keyword_String <> "" Then
                         SQL_String = "(" & Keyword_String & ")"
                     End If
 
@@ -323,7 +323,7 @@ Partial Public Class FormSearch
             End If
 
             'お気に入り検索
-            If chk_Favorite.Checked = True Then
+            If chk_Favorite.Checked = True AndAlso lst_Favorite.Items.Count > 0 Then
                 If SQL_String <> "" Then SQL_String &= " AND "
                 ' Each favourite matches on title, subtitle or detail. All favourites are ORed
                 ' inside one bracket, so the group joins the other conditions as a single AND

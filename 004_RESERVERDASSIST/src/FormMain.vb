@@ -13,9 +13,9 @@ Public Class FormMain
 
             ' 前回入力した情報の表示
             Me.txt_IP.Text = ClassMain.cls.RD_IP
-            ' Throws if the stored port is outside 1 to 65000; the user ID and password then keep
-            ' their designer defaults.
-            Me.nud_Port.Value = ClassMain.cls.RD_Port
+            ' A stored port outside the control's range is brought within it before display, so
+            ' the user ID and password below are still loaded.
+            Me.nud_Port.Value = Math.Min(Math.Max(CDec(ClassMain.cls.RD_Port), Me.nud_Port.Minimum), Me.nud_Port.Maximum)
             Me.txt_ID.Text = ClassMain.cls.RD_UserName
             Me.txt_Pass.Text = ClassMain.cls.RD_Password
 

@@ -257,7 +257,7 @@ Class ClassMain
             cls_Config.RD_Model = Read_Version()
 
             RD_IP = cls_Config.RD_IP
-            ' ByRef: a host name is replaced by its first resolved address, because rd_connect
+            ' ByRef: a host name is replaced by its first resolved IPv4 address, because rd_connect
             ' needs a dotted IPv4 string for IPAddress.Parse.
             If Get_IPAddress(RD_IP) = False Then
                 MessageBox.Show("IPアドレス(ホスト名)が不正です", _
@@ -597,6 +597,7 @@ Class ClassMain
             Next
 
         Catch ex As Exception
+            If sock IsNot Nothing Then sock.Close()
             MessageBox.Show(ex.Message, "例外エラー発生(rd_connect)", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             Write_Error("rd_connect", ex.Message)
         End Try
@@ -693,9 +694,9 @@ Class ClassMain
                 webreq.UserAgent = "Mozilla/4.0 (compatible; MSIE 6.0; Windows XP)"
                 webreq.Referer = "http://" & SERVER & "/"
 
-                ' Auth is built once per get_rdinfo for the first page's path and is sent
-                ' unchanged with this second request.
+                ' Auth is built again for this second request's path.
                 If Auth <> "" Then
+                    Auth = rd_connect(RootPath & "/" & pgno & Filename)
                     webreq.Headers.Add(HttpRequestHeader.Authorization, Auth)
                 End If
 
@@ -1474,6 +1475,7 @@ Class ClassMain
                 If errorResponse.StatusCode = HttpStatusCode.OK Or errorResponse.StatusCode = HttpStatusCode.Unauthorized Then
                     Net_Check = True
                 End If
+                errorResponse.Close()
             End If
         Finally
             If responce IsNot Nothing Then
@@ -1675,15 +1677,17 @@ Class ClassMain
                 Exit Function
             End If
 
-            ' The first resolved address replaces HostName. A name with no addresses returns
+            ' The first resolved IPv4 address replaces HostName. A name with no such address returns
             ' False, and a lookup failure is logged and returns False.
             Dim address As System.Net.IPHostEntry = System.Net.Dns.GetHostEntry(HostName)
             Dim ipa As System.Net.IPAddress
             For Each ipa In address.AddressList
                 '最初のIPアドレスを返す.
-                HostName = ipa.ToString
-                Get_IPAddress = True
-                Exit For
+                If ipa.AddressFamily = AddressFamily.InterNetwork Then
+                    HostName = ipa.ToString
+                    Get_IPAddress = True
+                    Exit For
+                End If
             Next
 
         Catch ex As Exception

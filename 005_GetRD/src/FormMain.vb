@@ -138,8 +138,6 @@ Partial Public Class FormMain
                 Exit Sub
             End If
 
-            Me.DialogResult = System.Windows.Forms.DialogResult.OK
-
             cls_Config.RD_IP = txt_IP.Text
             cls_Config.RD_Port = nud_Port.Value
             cls_Config.RD_UserID = txt_ID.Text
@@ -171,6 +169,7 @@ Partial Public Class FormMain
             Using sw = New StreamWriter(GetAssmblyDirecrtory() & "\" & System.IO.Path.GetFileNameWithoutExtension(Application.ExecutablePath) & ".ChannelConvert", True, System.Text.Encoding.GetEncoding(932))
                 sw.Write(strChannel)
             End Using
+            Me.DialogResult = System.Windows.Forms.DialogResult.OK
             Me.Close()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "例外エラー発生(btn_Save_Click)", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
@@ -282,7 +281,7 @@ Partial Public Class FormMain
 
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "例外エラー発生(btn_Def_Click)", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
     End Sub
 
@@ -329,7 +328,7 @@ Partial Public Class FormMain
                             "完了", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "例外エラー発生(btn_Copy_Click)", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
     End Sub
 

@@ -154,7 +154,7 @@ Class ClassMain
                     ' then rewrites the defaults.
                     File.Delete(FileName)
                     MessageBox.Show("データに不整合が見つかったため初期化しました。", "データエラー", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
-                    Check_Config(False)
+                    Check_Config(FormShow_Flag)
                 End Try
             End If
         Catch ex As Exception
@@ -188,6 +188,7 @@ Class ClassMain
                 If errRes.StatusCode = HttpStatusCode.OK Or errRes.StatusCode = HttpStatusCode.Unauthorized Then
                     ret = True
                 End If
+                errRes.Close()
             End If
         Finally
             If Not (result Is Nothing) Then

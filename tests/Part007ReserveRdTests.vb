@@ -9,7 +9,8 @@ Public Class Part007ReserveRdTests
         Using rec As New Harness.Recorder()
             Dim root = Harness.NewInstall()
             Harness.WriteData(Path.Combine(root, "user_channel.dat"), "0,area1.dat,A01,ch1.dat,NHK1,011,ＮＨＫ総合,1,http://localhost/")
-            Harness.WriteData(Path.Combine(root, "data", "epg", "261215_test.dat"), "8,ch1.dat,NHK1,2026,12,15,21:00,21:54,ニュース９,副題,詳細,ニュース,,,,,,,,")
+            Harness.WriteData(Path.Combine(root, "data", "epg", "261215_test.dat"), "8,ch1.dat,NHK1,2026,12,15,21:00,21:54,ニュース９,副題,詳細,ニュース,,,,,,,,",
+                              "9,ch1.dat,NHK1,2026,12,15,25:00,25:30,深夜便,副題,詳細,ニュース,,,,,,,,")
             ' The shell cannot open a URL under Mono: the settings name a browser, curl.
             File.WriteAllText(Path.Combine(root, "plugin", "act_epg", "RESERVE_RD.config"), "<?xml version=""1.0""?><ClassXml><RD_IP>127.0.0.1</RD_IP>" &
                 "<RD_Port>" & rec.Port & "</RD_Port><Response_Port>10480</Response_Port><Host_Auto>true</Host_Auto><Host_Select>false</Host_Select>" &
@@ -18,6 +19,9 @@ Public Class Part007ReserveRdTests
             Assert.Contains("FORM FormWait: RD_IEPG", log)
             Assert.Contains("EXIT 0", log)
             Assert.Equal({"101,ON,ニュース９,R1,ＮＨＫ総合,2026/12/15(火),21:00,21:54,副題\r\n詳細"}, rec.Lines("list"))
+            ' A programme listed past midnight (25:00) is on the next day.
+            Harness.Run(Path.Combine(root, "plugin", "act_epg", "RESERVE_RD.exe"), "Part007ReserveRdTests.Wait", "FILE=261215_test.dat", "ID=9")
+            Assert.Equal("102,ON,深夜便,R1,ＮＨＫ総合,2026/12/16(水),01:00,01:30,副題\r\n詳細", rec.Lines("list").Last())
         End Using
     End Sub
 

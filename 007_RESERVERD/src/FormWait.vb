@@ -123,7 +123,7 @@ Public Class FormWait
                 '24時以上の時間を比較する（開始時間）
                 If hour >= 24 Then
                     ' Listing times can run past midnight, e.g. "25:30"; the hour drops by 24 to
-                    ' "01:30" and ":30" is kept, while the year, month and day stay as listed.
+                    ' "01:30" and ":30" is kept, and the day is moved on after parsing below.
                     Start_Time = Strings.Right("0" & hour - 24, 2) & Mid(Start_Time, 3, 3)
                 End If
                 '24時以上の時間を比較する（終了時間）
@@ -134,6 +134,12 @@ Public Class FormWait
                 ' CDate parses under the current culture, e.g. "2008/9/29 01:30".
                 Date_Start = CDate(Date_Y & "/" & Date_M & "/" & Date_D & " " & Start_Time)
                 Date_End = CDate(Date_Y & "/" & Date_M & "/" & Date_D & " " & End_Time)
+                If hour >= 24 Then
+                    Date_Start = Date_Start.AddDays(1)
+                    Date_Y = Format(Date_Start, "yyyy")
+                    Date_M = Format(Date_Start, "MM")
+                    Date_D = Format(Date_Start, "dd")
+                End If
 
                 'メニュー設定により時間のマイナス処理等
                 If cls.StartTime1minus Then
@@ -205,7 +211,8 @@ Public Class FormWait
 
     Public Sub Listen_RD()
         Dim listenAddress As IPAddress '利用するIPアドレス
-        Dim listener As TcpListener
+        Dim listener As TcpListener = Nothing
+        Dim client As TcpClient = Nothing
         Dim netStream As NetworkStream
         Dim ms As MemoryStream
 
@@ -218,7 +225,7 @@ Public Class FormWait
             Dim listenPort As Integer = cls.Response_Port
 
             'ホスト名からIPアドレスを取得
-            listenAddress = System.Net.Dns.GetHostEntry(Dns.GetHostName()).AddressList(0)
+            listenAddress = Array.Find(System.Net.Dns.GetHostEntry(Dns.GetHostName()).AddressList, Function(a As IPAddress) a.AddressFamily = AddressFamily.InterNetwork)
 
             ' TcpListener オブジェクトの生成と接続待ち
             listener = New TcpListener(listenAddress, listenPort)
@@ -228,7 +235,7 @@ Public Class FormWait
             Me.Invoke(dlg_ListenerStart)
 
             ' Only one connection is accepted; the listener is stopped after it.
-            Dim client As TcpClient = listener.AcceptTcpClient
+            client = listener.AcceptTcpClient
             ' NetworkStream オブジェクトの生成
             netStream = client.GetStream
 
@@ -241,8 +248,8 @@ Public Class FormWait
                 readSize = netStream.Read(data, 0, data.Length)
 
                 If readSize = 0 Then
-                    ' If the peer closes without sending, the thread ends and the form stays open.
-                    Exit Sub
+                    ' If the peer closes without sending, the connection is closed and the form closes.
+                    Exit Do
                 End If
 
                 ms.Write(data, 0, readSize)
@@ -268,6 +275,8 @@ Public Class FormWait
         Catch ex As Exception
             MessageBox.Show(ex.Message, "例外エラー発生(Listen_RD)", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             Write_Error("Listen_RD", ex.Message)
+            If client IsNot Nothing Then client.Close()
+            If listener IsNot Nothing Then listener.Stop()
         End Try
 
     End Sub

@@ -143,6 +143,11 @@ Friend Class ClassMain
             End If
 
             dv_Reserved = Read_dv_Reserved(Path_Data_Rec)
+            If dv_Reserved Is Nothing Then
+                MessageBox.Show("予約情報の取得に失敗しました", "取得エラー", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
+                form_main.Dispose()
+                Exit Sub
+            End If
             ' Doubling the quotes keeps an ID that contains an apostrophe inside the filter
             ' literal. For example, O'Neil becomes 'O''Neil'.
             dv_Reserved.RowFilter = "ID = '" & cmd_ID.Replace("'", "''") & "'"
@@ -263,6 +268,7 @@ Friend Class ClassMain
                 If err_res.StatusCode = Net.HttpStatusCode.OK Or err_res.StatusCode = Net.HttpStatusCode.Unauthorized Then
                     On_Net = True
                 End If
+                err_res.Close()
             End If
         Finally
             If [res] IsNot Nothing Then
@@ -281,7 +287,7 @@ Friend Class ClassMain
     ''' Returns True only when the ping succeeds. Every failure shows a message box.
     ''' </summary>
     Public Shared Function Net_Check_(ByVal HostUrl As String) As Boolean
-        Dim p As System.Net.NetworkInformation.Ping
+        Dim p As System.Net.NetworkInformation.Ping = Nothing
         Dim reply As System.Net.NetworkInformation.PingReply
         Dim Cnn_Err As Boolean = False
 
@@ -293,9 +299,12 @@ Friend Class ClassMain
             Else
                 MessageBox.Show("Ping失敗(" & reply.Status.ToString() & ")", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             End If
-            p.Dispose()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "エラー発生", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+        Finally
+            If p IsNot Nothing Then
+                p.Dispose()
+            End If
         End Try
         Return Cnn_Err
 

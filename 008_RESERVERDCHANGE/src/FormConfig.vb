@@ -159,6 +159,7 @@ Public Class FormConfig
             Me.Close()
 
         Catch ex As Exception
+            Me.DialogResult = DialogResult.None
             MessageBox.Show(ex.Message, "例外エラー発生(btn_Save_Click)", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             Write_Error("btn_Save_Click", ex.Message)
         End Try
@@ -237,7 +238,8 @@ Public Class FormConfig
                 MessageBox.Show("作成されました。" & vbCrLf & "新しい定義の設定はEpgNavi本体の" & vbCrLf & "設定を閉じて再度開いてください", "完了", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "例外エラー発生(btn_Copy_Click)", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+            Write_Error("btn_Copy_Click", ex.Message)
         End Try
     End Sub
 End Class

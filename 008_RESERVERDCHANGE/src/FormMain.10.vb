@@ -160,7 +160,7 @@ Partial Public Class FormMain
             If cmb_Setting.SelectedIndex >= 0 Then
                 If dv_Setting.Count > 0 AndAlso cmb_Setting.SelectedIndex <= dv_Setting.Count - 1 Then
                     ' Combos with no items are skipped. Any other exception ends the handler
-                    ' silently, and the combos after it keep their previous selection.
+                    ' with a message, and the combos after it keep their previous selection.
                     If cmb_Genre.Items.Count > 0 Then
                         cmb_Genre.SelectedIndex = ComboDefault(dv_Setting(cmb_Setting.SelectedIndex)("cmb_Genre"))
                     End If
@@ -219,7 +219,8 @@ Partial Public Class FormMain
             End If
 
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message, _
+                           "例外エラー発生(cmb_Setting_SelectedIndexChanged)", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
 
     End Sub
@@ -237,7 +238,7 @@ Partial Public Class FormMain
             DefaultIndex = 0
         End If
         c = DefaultIndex
-        If CDbl(index) < 0 Then
+        If DefaultIndex < 0 Then
             c = 0
         End If
         Return c

@@ -118,7 +118,8 @@ Partial Public Class FormMain
             Next
 
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message)
+            Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
         End Try
 
 

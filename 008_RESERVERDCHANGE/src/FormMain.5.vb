@@ -101,6 +101,8 @@ Partial Public Class FormMain
 		Catch ex As Exception
 			MessageBox.Show(ex.Message, "例外エラー発生(rd_connect)", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
 			Call Write_Error("rd_connect", ex.Message)
+		Finally
+			If sock IsNot Nothing Then sock.Close()
 		End Try
 
 		rd_connect = auth_str
@@ -151,6 +153,7 @@ Partial Public Class FormMain
 
                 Res_Array = Split(Web, vbCrLf)
 				Dim item() As Object = New Object(5) {}
+				Dim pg_found As Boolean = False
 
 				If Filename = Me.FileName1 Then
 					Filename = Me.FileName2
@@ -162,6 +165,7 @@ Partial Public Class FormMain
                     If InStr(Res_Temp, Filename) > 0 Then
                         item = Split(Res_Temp, "/")
                         pgno = item(2)
+                        pg_found = True
 
                         Exit For
                     ElseIf InStr(Res_Temp, "</body>") > 0 Then
@@ -169,6 +173,7 @@ Partial Public Class FormMain
                     End If
                 Next
                 Web = ""
+                If Not pg_found Then Return ""
                 Auth = rd_connect(RootPath + "/" + pgno + Filename, "GET")
                 Me.webreq = CType(WebRequest.Create("http://" + SERVER + RootPath + "/" + pgno + Filename), System.Net.HttpWebRequest)
 
@@ -291,6 +296,9 @@ Partial Public Class FormMain
             End If
 
 			Call WriteText(RepTitle, "\RESERVE_RD_CHANGE_LOG.txt", True, False)
+		Catch ex As WebException When TypeOf ex.Response Is HttpWebResponse AndAlso CType(ex.Response, HttpWebResponse).StatusCode = HttpStatusCode.Unauthorized
+			MessageBox.Show("認証に失敗しました。IDとパスをご確認ください", "認証エラー", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
+			Call Write_Error("get_rdinfo", ex.Message)
 		Catch ex As Exception
 			MessageBox.Show(ex.Message, "例外エラー発生(get_rdinfo)", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
 			Call Write_Error("get_rdinfo", ex.Message)

@@ -673,9 +673,9 @@ Partial Public Class FormMain
                         Case "3"
                             Me.cmb_Enc_type.SelectedIndex = 0
                         Case "1"
-                            Me.cmb_Enc_type.SelectedIndex = 1
+                            Me.cmb_Enc_type.SelectedIndex = If(cls_Config.RD_Model_EXT, 0, 1)
                         Case "2"
-                            Me.cmb_Enc_type.SelectedIndex = 2
+                            Me.cmb_Enc_type.SelectedIndex = If(cls_Config.RD_Model_EXT, 1, 2)
                     End Select
 
                 Case "2"

@@ -502,17 +502,21 @@ Plate_Finish:
 
                 ' The old file is removed only after the dialog returns OK, so cancelling leaves
                 ' the saved settings untouched.
-                If System.IO.File.Exists(FileName) Then
-                    System.IO.File.Delete(FileName)
-                End If
+                Try
+                    If System.IO.File.Exists(FileName) Then
+                        System.IO.File.Delete(FileName)
+                    End If
 
-                'シリアライズするためのオブジェクトを作成する
-                Dim Serializer As New System.Xml.Serialization.XmlSerializer(GetType(ClassConfig))
-                Using Fs As New System.IO.FileStream(FileName, System.IO.FileMode.Create)
-                    'シリアライズする
-                    Serializer.Serialize(Fs, ClassMain.cls_Config)
-                End Using
-                MessageBox.Show("正常に保存されました", "保存完了", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
+                    'シリアライズするためのオブジェクトを作成する
+                    Dim Serializer As New System.Xml.Serialization.XmlSerializer(GetType(ClassConfig))
+                    Using Fs As New System.IO.FileStream(FileName, System.IO.FileMode.Create)
+                        'シリアライズする
+                        Serializer.Serialize(Fs, ClassMain.cls_Config)
+                    End Using
+                    MessageBox.Show("正常に保存されました", "保存完了", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
+                Catch exSave As Exception
+                    MessageBox.Show("設定の保存に失敗しました" & vbCrLf & exSave.Message, "保存失敗", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+                End Try
             End If
 
             F.Dispose()

@@ -151,10 +151,10 @@ Partial Public Class FormMain
 
             If cmb_Setting.SelectedIndex = -1 Then
                 ' Duplicate names are checked only when the text was typed rather than picked from
-                ' the list. The match is exact after trimming.
+                ' the list. The match is exact after trimming and replacing commas as when stored.
                 If dv_Setting.Count > 0 Then
                     For i As Integer = 0 To dv_Setting.Count - 1
-                        If cmb_Setting.Text.Trim = dv_Setting.Item(i).Item("SET_NAME") Then
+                        If cmb_Setting.Text.Trim.Replace(",", "、") = dv_Setting.Item(i).Item("SET_NAME") Then
                             MessageBox.Show("既に存在します。違う名前を指定してください", "エラー", _
                                       MessageBoxButtons.OK, MessageBoxIcon.Warning, _
                                       MessageBoxDefaultButton.Button1)

@@ -15,7 +15,7 @@ Public Class Part009ReserveRdPostTests
             "1,area1.dat,A01,ch2.dat,NTV,041,日本テレビ,4,http://localhost/")
         Dim d = Day.ToString("yyyy,MM,dd")
         Harness.WriteData(Path.Combine(root, "data", "epg", GuideFile), "8,ch2.dat,NTV," & d & ",21:00,21:54,夜のドラマ,第1話,あらすじ,ドラマ,,,,,,,,",
-            "9,ch1.dat,NHK1," & d & ",22:00,22:30,追跡ニュース,,,報道,,,,,,,,")
+            "9,ch1.dat,NHK1," & d & ",22:00,22:30,追跡ニュース,,,報道,,,,,,,,", "10,ch2.dat,NTV," & d & ",25:00,25:30,深夜アニメ,,,アニメ,,,,,,,,")
         Harness.WriteData(Path.Combine(root, "program_chase.txt"), "NHK1,追跡")
         Directory.CreateDirectory(Path.Combine(root, "data", "rec"))
         Dim getRec = Path.Combine(root, "plugin", "get_rec")
@@ -93,6 +93,9 @@ Public Class Part009ReserveRdPostTests
             Assert.Contains("MSG 登録結果: 正常に登録されました", log)
             Assert.Equal({"101,ON,夜のドラマ,TS,日本テレビ," & RdDay & ",21:00,21:54,第1話\r\nあらすじ"}, rec.Lines("list"))
             Assert.Equal("Get_RD", File.ReadAllText(Path.ChangeExtension(exe, "reget")))
+            ' A programme listed past midnight (25:00) is on the next day.
+            log = Harness.Run(exe, "Part009ReserveRdPostTests.Register", "FILE=" & GuideFile, "ID=10")
+            Assert.Contains("SHOWN 深夜アニメ " & Day.AddDays(1).ToString("yyyy/MM/dd") & " 01:00 01:30 地上デジタル 日本テレビ", log)
         End Using
     End Sub
 

@@ -236,7 +236,7 @@ Class ClassMain
 
                 ' Guide times past midnight are written with hours of 24 and over, e.g. "25:30".
                 ' CDate cannot parse those, so the hour becomes "01" and Mid(…, 3, 3) keeps ":30".
-                ' The date fields are left as they are.
+                ' The date is then moved on by one day below.
                 Dim temp_StartTime As Integer = CType(Mid(dv_Program(0).Row("START_TIME"), 1, 2), Integer)
                 Dim temp_EndTime As Integer = CType(Mid(dv_Program(0).Row("END_TIME"), 1, 2), Integer)
 
@@ -250,6 +250,15 @@ Class ClassMain
 
                 DateTime_Start = CDate(Start_Date_Y & "/" & Start_Date_M & "/" & Start_Date_D & " " & Start_Time)
                 DateTime_End = CDate(Start_Date_Y & "/" & Start_Date_M & "/" & Start_Date_D & " " & End_Time)
+                If temp_StartTime >= 24 Then
+                    DateTime_Start = DateTime_Start.AddDays(1)
+                    Start_Date_Y = Format(DateTime_Start, "yyyy")
+                    Start_Date_M = Format(DateTime_Start, "MM")
+                    Start_Date_D = Format(DateTime_Start, "dd")
+                End If
+                If temp_EndTime >= 24 Then
+                    DateTime_End = DateTime_End.AddDays(1)
+                End If
                 '===================================
                 If cls_Config.StartTime1minus = True Then
                     '開始時間から1分引く
@@ -476,6 +485,7 @@ Class ClassMain
                 If ex_Response.StatusCode = Net.HttpStatusCode.OK Or ex_Response.StatusCode = Net.HttpStatusCode.Unauthorized Then
                     pretemp_Result = True
                 End If
+                ex_Response.Close()
             End If
         Finally
             If Not LocalWebResponse Is Nothing Then
@@ -582,7 +592,7 @@ Class ClassMain
                         mes = mes.Replace(cls_Config.RD_IP, "***.***IP***.***")
                     End If
                     If cls_Config.RD_Port.ToString <> "" Then
-                        mes = mes.Replace(cls_Config.RD_Port.ToString, "***Port***")
+                        mes = mes.Replace(":" & cls_Config.RD_Port.ToString, ":***Port***")
                     End If
                     mes = "■■■" & Now.ToString & "■■■■■■■■■■■■■■■■■■■■■■■■■■■■■■■■■■■" & vbNewLine & mes
                     '書き込む

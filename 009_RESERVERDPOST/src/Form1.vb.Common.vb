@@ -20,7 +20,7 @@ Partial Public Class FormMain
         '登録名
         PostData = PostData & "&detail=" & System.Web.HttpUtility.UrlEncode(txt_Detail.Text, Me.enc_jis)
         'ジャンル
-        If ary_Genre_value.Count >= cmb_Genre.SelectedIndex + 1 And 0 < ary_Genre_value.Count Then
+        If ary_Genre_value.Count >= cmb_Genre.SelectedIndex + 1 And 0 < ary_Genre_value.Count And 0 <= cmb_Genre.SelectedIndex Then
             PostData = PostData & "&genre=" & ary_Genre_value.Item(cmb_Genre.SelectedIndex)
         End If
         '録画タイプ

@@ -139,7 +139,6 @@ Public Class FormConfig
                 Exit Sub
             End If
             ' Only the IP is required, and it is checked before anything is written to cls_Config.
-            DialogResult = Windows.Forms.DialogResult.OK
             ClassMain.cls_Config.RD_IP = Me.txt_RD_IP.Text
 
             ' Blank or "0" falls back to 80, so "" and "0" both save 80, while "8080" saves 8080.
@@ -171,6 +170,7 @@ Public Class FormConfig
             End If
             ClassMain.cls_Config.RD_Model_EXT = Me.chk_RD_Model3.Checked
             ClassMain.cls_Config.RD_Config = Me.cmb_RdConfig.Text
+            DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "例外エラー発生(btn_Save_Click)", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
@@ -216,7 +216,7 @@ Public Class FormConfig
     ''' <summary>
     ''' Every file named ExeFileName.* is copied under the new name with its extension kept. For
     ''' example, with ExeFileName X and new name Y, X.exe becomes Y.exe and X.ini becomes Y.ini. Any
-    ''' failure ends silently, and files already copied stay.
+    ''' failure shows a message and is logged, and files already copied stay.
     ''' </summary>
     Private Sub btn_Copy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Copy.Click
         Dim FileList As New System.Collections.ArrayList
@@ -261,6 +261,8 @@ Public Class FormConfig
 
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "例外エラー発生(btn_Copy_Click)", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+            ClassMain.Write_Error("btn_Copy_Click", ex.Message)
         End Try
 
     End Sub

@@ -88,6 +88,12 @@ Public Class FormConfigMail
                 Exit Sub
             End If
 
+            If Not (Me.txt_PopPort.Text.Trim = "" Or Me.txt_PopPort.Text.Trim = "0" Or IsNumeric(Me.txt_PopPort.Text.Trim) = True) Then
+                MessageBox.Show("ポートは半角数字で入力してください", "入力エラー", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
+                Me.txt_PopPort.Focus()
+                Exit Sub
+            End If
+
 
             ' A port of "0" is replaced by the default 25; other numeric text is stored trimmed.
             If Me.txt_SmtpPort.Text.Trim = "" Or Me.txt_SmtpPort.Text.Trim = "0" Then
@@ -113,8 +119,8 @@ Public Class FormConfigMail
             cls_Config.Mail_MailPass = Me.txt_MailPass.Text
             cls_Config.Mail_Pop = Me.txt_Pop.Text
 
-            ' Everything above is already written to cls_Config when this check rejects the POP
-            ' port. A blank or "0" becomes 110.
+            ' The POP port was checked before anything was written to cls_Config. A blank or "0"
+            ' becomes 110.
             If Me.txt_PopPort.Text.Trim = "" Or Me.txt_PopPort.Text.Trim = "0" Then
                 cls_Config.Mail_PopPort = 110
             ElseIf IsNumeric(Me.txt_PopPort.Text.Trim) = True Then

@@ -29,6 +29,8 @@ Partial Public Class FormMain
             End If
         Catch ex As Exception
             ClassMain.Write_Error("PopBeforeSMTP", ex.Message)
+        Finally
+            tcp.Close()
         End Try
     End Sub
 

@@ -164,6 +164,7 @@ Partial Public Class FormMain
                 ' The text is turned back into bytes so a StreamReader can walk it line by line.
                 ' Passing that same reader to Make_ArrayList lets it read the lines that follow a
                 ' header.
+                Dim page As String = body
                 Dim tmp As Byte() = enc_jis.GetBytes(body)
 
                 Using ms As New MemoryStream()
@@ -181,8 +182,8 @@ Partial Public Class FormMain
                         'ストリームの終わりまで繰り返す
                         Do While sr.EndOfStream <> True
                             ' Body is reused for each line read here, so after the loop it holds
-                            ' only the last line of the page. The Unauthorized check and the
-                            ' second log write below see that line, not the whole page.
+                            ' only the last line of the page. The second log write below sees
+                            ' that line, not the whole page.
                             body = sr.ReadLine
 
                             If InStr(body, "var double_encode_flg") > 0 Then
@@ -393,7 +394,7 @@ Partial Public Class FormMain
                 End Using
 
                 ' This exit also leaves Get_Flag unchanged.
-                If InStr(body, "Unauthorized") > 0 Then
+                If InStr(page, "Unauthorized") > 0 Then
                     MessageBox.Show("認証に失敗しました。IDとパスをご確認ください", "認証エラー", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                     Exit Sub
                 End If

@@ -91,6 +91,7 @@ Partial Public Class FormMain
                 ' reader sr is handed to Make_ArrayList and Make_ArrayDateList, so any lines they
                 ' read are skipped by this loop.
                 Dim bytesRes As Byte() = enc_jis.GetBytes(str_html)
+                Dim page_html As String = str_html
 
                 Using ms As New System.IO.MemoryStream
                     If bytesRes.Length = 0 Then Exit Sub
@@ -100,8 +101,8 @@ Partial Public Class FormMain
                     Using sr As New System.IO.StreamReader(ms, enc_jis)
                         Do While (Not sr.EndOfStream)
                             ' str_html is reused for each line. After the loop it holds only the
-                            ' last line read, and the checks and log write after the loop see only
-                            ' that line.
+                            ' last line read, and the log write after the loop sees only that
+                            ' line.
                             str_html = sr.ReadLine()
 
                             ' double_encode_flg decides the encode-type and Vrate entries, in the
@@ -270,7 +271,7 @@ Partial Public Class FormMain
                 ' A failed login shows a warning and exits before Get_Flag is set. An HTTP error
                 ' status makes GetResponse throw instead, so that case reaches the Catch, not this
                 ' check.
-                If InStr(str_html, "Unauthorized") > 0 Then
+                If InStr(page_html, "Unauthorized") > 0 Then
                     MessageBox.Show("認証に失敗しました。IDとパスをご確認ください", "認証エラー", _
                     MessageBoxButtons.OK, MessageBoxIcon.Exclamation, _
                     MessageBoxDefaultButton.Button1)

@@ -378,8 +378,9 @@ Partial Public Class FormMain
                 End If
             End If
         Catch ex As Exception
-            ' Any failure here is only logged. No message is shown and the form stays open.
+            ' Any failure here is logged and shown to the user. The form stays open.
             Write_Error("Post_Regist2", ex.Message)
+            MessageBox.Show("登録できませんでした" & vbCrLf & ex.Message, "登録結果", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
     End Sub
     ''' <summary>

@@ -81,7 +81,7 @@ Public Class FormReserveList
         Dim dr As DataRow
         Dim dv As DataView = Nothing
 
-        ' Any failure while reading, such as a line with too many fields, leaves dv as Nothing.
+        ' Any failure while reading leaves dv as Nothing.
         ' Rows already read are discarded.
         Try
 
@@ -136,10 +136,10 @@ Public Class FormReserveList
                             Do Until sr.EndOfStream = True
                                 ' The file name is put in front so it fills FILE_NAME. The line's
                                 ' own comma fields then fill ID, CHANNEL_FILENAME and the rest in
-                                ' column order. A line with more than 20 fields makes ItemArray
-                                ' throw. A comma inside a field shifts every later column.
+                                ' column order. Fields past the 20th are kept whole in MEMO.
+                                ' A comma inside a field shifts every later column.
                                 buf = Path.GetFileName(f) & "," & sr.ReadLine
-                                cols = buf.Split(",")
+                                cols = buf.Split(New Char() {","c}, dt.Columns.Count)
                                 dr = dt.NewRow
                                 dr.ItemArray = cols
                                 dt.Rows.Add(dr)
@@ -184,7 +184,7 @@ Public Class FormReserveList
                                 'データを追加
                                 Do Until sr.EndOfStream = True
                                     buf = Path.GetFileName(f) & "," & sr.ReadLine
-                                    cols = buf.Split(",")
+                                    cols = buf.Split(New Char() {","c}, dt.Columns.Count)
                                     dr = dt.NewRow
                                     dr.ItemArray = cols
                                     dt.Rows.Add(dr)
@@ -235,9 +235,9 @@ Public Class FormReserveList
                     Using sr As New StreamReader(fs, Me.enc_jis)
                         Do Until sr.EndOfStream = True
                             dr = dt.NewRow
-                            ' Each line gives up to 6 fields, in column order. A seventh field
-                            ' throws, and the whole list is dropped.
-                            dr.ItemArray = sr.ReadLine.Split(",")
+                            ' Each line gives up to 6 fields, in column order. Anything past
+                            ' the fifth comma stays in POST_MESSAGE.
+                            dr.ItemArray = sr.ReadLine.Split(New Char() {","c}, dt.Columns.Count)
                             dt.Rows.Add(dr)
                         Loop
                     End Using
@@ -265,9 +265,10 @@ Public Class FormReserveList
 
             'チャンネルハッシュを作成(Code=Key,Name=Value)
             For i As Integer = 0 To Me.dv_Channel.Count - 1
-                ' Hashtable.Add throws on a repeated CHANNEL_CODE. The empty Catch then ends the
-                ' loop, so channels after that point get no name.
-                Me.hash_Channel.Add(Me.dv_Channel.Item(i)("CHANNEL_CODE"), Me.dv_Channel.Item(i)("CHANNEL_NAME"))
+                ' A repeated CHANNEL_CODE keeps the name from its first entry.
+                If Not Me.hash_Channel.ContainsKey(Me.dv_Channel.Item(i)("CHANNEL_CODE")) Then
+                    Me.hash_Channel.Add(Me.dv_Channel.Item(i)("CHANNEL_CODE"), Me.dv_Channel.Item(i)("CHANNEL_NAME"))
+                End If
             Next
 
         Catch ex As Exception
@@ -400,7 +401,7 @@ Public Class FormReserveList
                 dv_Program.RowFilter = filter
 
                 '抽出された予約ワードがあるか
-                If dv_Program.Count > 0 Then
+                If filter <> "" AndAlso dv_Program.Count > 0 Then
 
                     'フィルタをかけたDVを検索
                     For i As Integer = 0 To dv_Program.Count - 1

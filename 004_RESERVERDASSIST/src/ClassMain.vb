@@ -333,8 +333,7 @@ Public Class ClassMain
 
     ''' <summary>
     ''' Loads cls from the settings file. A file that fails to deserialize is deleted, and the
-    ''' method calls itself, which writes defaults. That retry passes a literal, so in this case the
-    ''' caller's flag is left unchanged.
+    ''' method calls itself with the caller's flag, which writes defaults and sets the flag.
     ''' </summary>
     Private Shared Sub Check_Config(ByRef FormShow_Flag As Boolean)
         Try
@@ -348,7 +347,7 @@ Public Class ClassMain
                     System.IO.File.Delete(FileName)
                     MessageBox.Show("データに不整合が見つかったため初期化しました。", "データエラー", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
 
-                    Check_Config(False)
+                    Check_Config(FormShow_Flag)
                 End Try
             Else
                 ' Defaults are written at once so the next run finds a file, and the flag makes

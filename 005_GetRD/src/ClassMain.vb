@@ -464,10 +464,9 @@ Class ClassMain
                     MessageBox.Show("データに不整合が見つかったため初期化しました。", _
                     "データエラー", MessageBoxButtons.OK, _
                     MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
-                    ' The file is gone now, so this call writes defaults. Its flag is a literal,
-                    ' so the caller's FormShow_Flag stays False and the fetch goes on with
-                    ' defaults.
-                    Check_Config(False)
+                    ' The file is gone now, so this call writes defaults and sets the caller's
+                    ' FormShow_Flag.
+                    Check_Config(FormShow_Flag)
                 End Try
             End If
 

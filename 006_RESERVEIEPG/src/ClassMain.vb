@@ -340,7 +340,7 @@ Partial Class ClassMain
                 Catch ex As Exception
                     IO.File.Delete(FileName)
                     MessageBox.Show("データに不整合が見つかったため初期化しました。", "データエラー", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
-                    Check_Config(False)
+                    Check_Config(FormShow_Flag)
                 End Try
 
             Else

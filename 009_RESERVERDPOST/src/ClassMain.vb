@@ -427,8 +427,8 @@ Class ClassMain
                 Return
             Else
                 ' A file that fails to deserialize is deleted, and the recursive call then takes
-                ' the create-defaults branch, so it recurses one level only. The caller's flag is
-                ' not set on this path.
+                ' the create-defaults branch, so it recurses one level only and sets the caller's
+                ' flag.
                 Try
                     '設定ファイルを開く
                     Using stream As New FileStream(FileName, FileMode.OpenOrCreate, FileAccess.ReadWrite)
@@ -446,8 +446,7 @@ Class ClassMain
                     MessageBoxButtons.OK,
                     MessageBoxIcon.Warning,
                     MessageBoxDefaultButton.Button1)
-                    Dim str_Flag As Boolean = False
-                    Check_Config(str_Flag)
+                    Check_Config(FormShow_Flag)
                 End Try
             End If
         Catch ex As Exception

@@ -579,6 +579,7 @@ Public Class ClassMain
             Next
 
         Catch ex As Exception
+            If sock IsNot Nothing Then sock.Close()
             MessageBox.Show(ex.Message, "例外エラー発生(rd_connect)", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             ClassMain.Write_Error("rd_connect", ex.Message)
         End Try
@@ -707,6 +708,7 @@ Public Class ClassMain
                 Or r.StatusCode = System.Net.HttpStatusCode.Unauthorized Then
                     Net_Check = True
                 End If
+                r.Close()
             End If
         Finally
             If Not res Is Nothing Then

@@ -412,6 +412,7 @@ Partial Class ClassMain
                    errres.StatusCode = System.Net.HttpStatusCode.Unauthorized Then
                     actual = True
                 End If
+                errres.Close()
             End If
         Finally
             If response IsNot Nothing Then

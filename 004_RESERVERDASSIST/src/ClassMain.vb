@@ -144,7 +144,7 @@ Public Class ClassMain
 
                     '録画サーバー接続情報がアクティブになっているもの
                     RD_IP = cls.RD_IP
-                    ' Get_IPAddress rewrites RD_IP ByRef to the first resolved address. rd_connect
+                    ' Get_IPAddress rewrites RD_IP ByRef to the first resolved IPv4 address. rd_connect
                     ' needs this because it builds its endpoint with IPAddress.Parse.
                     If Get_IPAddress(RD_IP) = False Then
                         MessageBox.Show("IPアドレス(ホスト名)が不正です", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
@@ -742,8 +742,8 @@ Public Class ClassMain
 
     ''' <summary>
     ''' Returns False for a blank name. A dotted quad is accepted without range checks and left as
-    ''' it is. Any other name is resolved and replaced ByRef by the first address. An empty address
-    ''' list or a lookup error gives False, which is logged but not shown.
+    ''' it is. Any other name is resolved and replaced ByRef by the first IPv4 address. No such
+    ''' address or a lookup error gives False, which is logged but not shown.
     ''' </summary>
     Public Shared Function Get_IPAddress(ByRef HostName As String) As Boolean
         Get_IPAddress = False
@@ -760,9 +760,11 @@ Public Class ClassMain
             Dim hostEnt As IPHostEntry = System.Net.Dns.GetHostEntry(HostName)
 
             For Each ipAddr As IPAddress In hostEnt.AddressList
-                HostName = ipAddr.ToString
-                Get_IPAddress = True
-                Exit For
+                If ipAddr.AddressFamily = AddressFamily.InterNetwork Then
+                    HostName = ipAddr.ToString
+                    Get_IPAddress = True
+                    Exit For
+                End If
             Next
         Catch ex As Exception
             Write_Error("Get_IPAddress", ex.Message)

@@ -312,8 +312,8 @@ Friend Class ClassMain
 
     ''' <summary>
     ''' A string matching the pattern is accepted unchanged. Any other name is resolved by DNS and
-    ''' HostName is replaced with the first address, which may be IPv6. A blank name, a lookup error
-    ''' or an empty address list returns False, and errors go to ErrorLog.txt.
+    ''' HostName is replaced with the first IPv4 address. A blank name, a lookup error or no IPv4
+    ''' address returns False, and errors go to ErrorLog.txt.
     ''' </summary>
     Public Shared Function Get_IPAddress(ByRef HostName As String) As Boolean
         Dim Valid_IP As Boolean = False
@@ -329,9 +329,11 @@ Friend Class ClassMain
             Dim iphst = System.Net.Dns.GetHostEntry(HostName)
             Dim ipa As System.Net.IPAddress
             For Each ipa In iphst.AddressList
-                HostName = ipa.ToString
-                Valid_IP = True
-                Exit For
+                If ipa.AddressFamily = System.Net.Sockets.AddressFamily.InterNetwork Then
+                    HostName = ipa.ToString
+                    Valid_IP = True
+                    Exit For
+                End If
             Next
         Catch ex As Exception
             Write_Error("Get_IPAddress", ex.Message)

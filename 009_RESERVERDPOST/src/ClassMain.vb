@@ -519,7 +519,7 @@ Class ClassMain
     End Function
 
     ''' <summary>
-    ''' On success HostName is replaced with the first resolved address, which may be IPv6. Text
+    ''' On success HostName is replaced with the first resolved IPv4 address. Text
     ''' shaped like four dotted groups of 1 to 3 digits is returned unchanged, with no lookup. On
     ''' failure the error is logged, False is returned and HostName keeps its value.
     ''' </summary>
@@ -539,10 +539,12 @@ Class ClassMain
                 Dim ResultIPHostEntry As System.Net.IPHostEntry = System.Net.Dns.GetHostEntry(HostName)
                 'IPアドレスを表示する
                 For Each HostAddress As System.Net.IPAddress In ResultIPHostEntry.AddressList
-                    HostName = HostAddress.ToString
-                    Result = True
-                    '１つ目のIPだけを返す
-                    Exit For
+                    If HostAddress.AddressFamily = System.Net.Sockets.AddressFamily.InterNetwork Then
+                        HostName = HostAddress.ToString
+                        Result = True
+                        '１つ目のIPだけを返す
+                        Exit For
+                    End If
                 Next
             End If
         Catch ex As Exception

@@ -212,14 +212,14 @@ Partial Public Class FormMain
             data1 = data1 & "&title_name=" & System.Web.HttpUtility.UrlEncode(txt_Title.Text, enc_jis)
             ' The count test only lets through indexes up to Count - 1. Without a selection,
             ' SelectedIndex is -1, and the lookup would throw into the Catch at 402.
-            If Me.ary_Channel_list.Count >= Me.cmb_Channel_list.SelectedIndex + 1 And Me.ary_Channel_list.Count > 0 Then
+            If Me.ary_Channel_list.Count >= Me.cmb_Channel_list.SelectedIndex + 1 And Me.ary_Channel_list.Count > 0 And Me.cmb_Channel_list.SelectedIndex >= 0 Then
                 ' The channel is URL-encoded with the default encoding, not enc_jis. The whole
                 ' result is then uppercased, escapes and letters alike, so "bs/1" becomes
                 ' "bs%2f1" and then "BS%2F1".
                 data1 = data1 & "&channel=" & StrConv(System.Web.HttpUtility.UrlEncode(Me.ary_Channel_list(Me.cmb_Channel_list.SelectedIndex)), VbStrConv.Uppercase)
             End If
             If Me.rbo_Week.Checked Then
-                If Me.ary_Date1.Count >= Me.cmb_Date1.SelectedIndex + 1 And Me.ary_Date1.Count > 0 Then
+                If Me.ary_Date1.Count >= Me.cmb_Date1.SelectedIndex + 1 And Me.ary_Date1.Count > 0 And Me.cmb_Date1.SelectedIndex >= 0 Then
                     data1 = data1 & "&date=" & System.Web.HttpUtility.UrlEncode(Me.ary_Date1(Me.cmb_Date1.SelectedIndex), enc_jis)
                 End If
             Else
@@ -245,7 +245,7 @@ Partial Public Class FormMain
             End If
             ' Fields whose combo is hidden are left out of the body entirely, not sent empty.
             If Me.cmb_Folder.Visible Then
-                If Me.ary_Folder.Count >= Me.cmb_Folder.SelectedIndex + 1 And Me.ary_Folder.Count > 0 Then
+                If Me.ary_Folder.Count >= Me.cmb_Folder.SelectedIndex + 1 And Me.ary_Folder.Count > 0 And Me.cmb_Folder.SelectedIndex >= 0 Then
                     data1 = data1 & "&folder=" & System.Web.HttpUtility.UrlEncode(Me.ary_Folder(Me.cmb_Folder.SelectedIndex), enc_jis)
                 End If
             End If
@@ -255,61 +255,61 @@ Partial Public Class FormMain
             data1 = data1 & "&start_minute=" & Me.txt_StartTime.Text.Split(New Char() {":"c})(1)
             data1 = data1 & "&end_hour=" & Me.txt_EndTime.Text.Split(New Char() {":"c})(0)
             data1 = data1 & "&end_minute=" & Me.txt_EndTime.Text.Split(New Char() {":"c})(1)
-            If Me.ary_Disc.Count >= Me.cmb_Disc.SelectedIndex + 1 And Me.ary_Disc.Count > 0 Then
+            If Me.ary_Disc.Count >= Me.cmb_Disc.SelectedIndex + 1 And Me.ary_Disc.Count > 0 And Me.cmb_Disc.SelectedIndex >= 0 Then
                 ' List values from here on are appended without URL encoding, so they must
                 ' already be valid form text.
                 data1 = data1 & "&disc=" & Me.ary_Disc(Me.cmb_Disc.SelectedIndex)
             End If
-            If Me.ary_Vrate.Count >= Me.cmb_Vrate.SelectedIndex + 1 And Me.ary_Vrate.Count > 0 Then
+            If Me.ary_Vrate.Count >= Me.cmb_Vrate.SelectedIndex + 1 And Me.ary_Vrate.Count > 0 And Me.cmb_Vrate.SelectedIndex >= 0 Then
                 data1 = data1 & "&vrate=" & Me.ary_Vrate(Me.cmb_Vrate.SelectedIndex)
             End If
-            If Me.ary_Amode.Count >= Me.cmb_Amode.SelectedIndex + 1 And Me.ary_Amode.Count > 0 Then
+            If Me.ary_Amode.Count >= Me.cmb_Amode.SelectedIndex + 1 And Me.ary_Amode.Count > 0 And Me.cmb_Amode.SelectedIndex >= 0 Then
                 data1 = data1 & "&amode=" & Me.ary_Amode(Me.cmb_Amode.SelectedIndex)
             End If
-            If Me.ary_Genre.Count >= Me.cmb_Genre.SelectedIndex + 1 And Me.ary_Genre.Count > 0 Then
+            If Me.ary_Genre.Count >= Me.cmb_Genre.SelectedIndex + 1 And Me.ary_Genre.Count > 0 And Me.cmb_Genre.SelectedIndex >= 0 Then
                 data1 = data1 & "&genre=" & Me.ary_Genre(Me.cmb_Genre.SelectedIndex)
             End If
-            If Me.ary_Dvdr.Count >= Me.cmb_Dvdr.SelectedIndex + 1 And Me.ary_Dvdr.Count > 0 Then
+            If Me.ary_Dvdr.Count >= Me.cmb_Dvdr.SelectedIndex + 1 And Me.ary_Dvdr.Count > 0 And Me.cmb_Dvdr.SelectedIndex >= 0 Then
                 data1 = data1 & "&dvdr=" & Me.ary_Dvdr(Me.cmb_Dvdr.SelectedIndex)
             End If
 
-            If Me.ary_LVoice.Count >= Me.cmb_LVoice.SelectedIndex + 1 And Me.ary_LVoice.Count > 0 Then
+            If Me.ary_LVoice.Count >= Me.cmb_LVoice.SelectedIndex + 1 And Me.ary_LVoice.Count > 0 And Me.cmb_LVoice.SelectedIndex >= 0 Then
                 data1 = data1 & "&lVoice=" & Me.ary_LVoice(Me.cmb_LVoice.SelectedIndex)
             End If
 
             If cmb_BVPerform.Visible Then
-                If Me.ary_BVPerform.Count >= Me.cmb_BVPerform.SelectedIndex + 1 And Me.ary_BVPerform.Count > 0 Then
+                If Me.ary_BVPerform.Count >= Me.cmb_BVPerform.SelectedIndex + 1 And Me.ary_BVPerform.Count > 0 And Me.cmb_BVPerform.SelectedIndex >= 0 Then
                     data1 = data1 & "&bVPerform=" & Me.ary_BVPerform(Me.cmb_BVPerform.SelectedIndex)
                 End If
             End If
 
             If cmb_BAutoChapter.Visible Then
-                If Me.ary_BAutoChapter.Count >= Me.cmb_BAutoChapter.SelectedIndex + 1 And Me.ary_BAutoChapter.Count > 0 Then
+                If Me.ary_BAutoChapter.Count >= Me.cmb_BAutoChapter.SelectedIndex + 1 And Me.ary_BAutoChapter.Count > 0 And Me.cmb_BAutoChapter.SelectedIndex >= 0 Then
                     data1 = data1 & "&bAutoChapter=" & Me.ary_BAutoChapter(Me.cmb_BAutoChapter.SelectedIndex)
                 End If
             End If
             If cmb_MagicChapter.Visible Then
-                If Me.ary_MagicChapter.Count >= Me.cmb_MagicChapter.SelectedIndex + 1 And Me.ary_MagicChapter.Count > 0 Then
+                If Me.ary_MagicChapter.Count >= Me.cmb_MagicChapter.SelectedIndex + 1 And Me.ary_MagicChapter.Count > 0 And Me.cmb_MagicChapter.SelectedIndex >= 0 Then
                     data1 = data1 & "&MagicChapter=" & Me.ary_MagicChapter(Me.cmb_MagicChapter.SelectedIndex)
                 End If
             End If
             If cmb_CM_Chapter.Visible Then
-                If Me.ary_CM_Chapter.Count >= Me.cmb_CM_Chapter.SelectedIndex + 1 And Me.ary_CM_Chapter.Count > 0 Then
+                If Me.ary_CM_Chapter.Count >= Me.cmb_CM_Chapter.SelectedIndex + 1 And Me.ary_CM_Chapter.Count > 0 And Me.cmb_CM_Chapter.SelectedIndex >= 0 Then
                     data1 = data1 & "&CM_Chapter=" & Me.ary_CM_Chapter(Me.cmb_CM_Chapter.SelectedIndex)
                 End If
             End If
             If cmb_Aspect.Visible Then
-                If Me.ary_Aspect.Count >= Me.cmb_Aspect.SelectedIndex + 1 And Me.ary_Aspect.Count > 0 Then
+                If Me.ary_Aspect.Count >= Me.cmb_Aspect.SelectedIndex + 1 And Me.ary_Aspect.Count > 0 And Me.cmb_Aspect.SelectedIndex >= 0 Then
                     data1 = data1 & "&aspect=" & Me.ary_Aspect(Me.cmb_Aspect.SelectedIndex)
                 End If
             End If
             If cmb_BAudioAutoChapter.Visible Then
-                If Me.ary_BAudioAutoChapter.Count >= Me.cmb_BAudioAutoChapter.SelectedIndex + 1 And Me.ary_BAudioAutoChapter.Count > 0 Then
+                If Me.ary_BAudioAutoChapter.Count >= Me.cmb_BAudioAutoChapter.SelectedIndex + 1 And Me.ary_BAudioAutoChapter.Count > 0 And Me.cmb_BAudioAutoChapter.SelectedIndex >= 0 Then
                     data1 = data1 & "&bAudioAutoChapter=" & Me.ary_BAudioAutoChapter(Me.cmb_BAudioAutoChapter.SelectedIndex)
                 End If
             End If
             If cmb_BDvdAutoChapter.Visible Then
-                If Me.ary_BDvdAutoChapter.Count >= Me.cmb_BDvdAutoChapter.SelectedIndex + 1 And Me.ary_BDvdAutoChapter.Count > 0 Then
+                If Me.ary_BDvdAutoChapter.Count >= Me.cmb_BDvdAutoChapter.SelectedIndex + 1 And Me.ary_BDvdAutoChapter.Count > 0 And Me.cmb_BDvdAutoChapter.SelectedIndex >= 0 Then
                     data1 = data1 & "&bDvdAutoChapter=" & Me.ary_BDvdAutoChapter(Me.cmb_BDvdAutoChapter.SelectedIndex)
                 End If
             End If

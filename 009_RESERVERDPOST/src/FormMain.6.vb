@@ -340,6 +340,7 @@ Partial Public Class FormMain
             End If
         Catch ex As Exception
             Write_Error("Post_Regist1", ex.Message)
+            MessageBox.Show("登録できませんでした" & vbCrLf & ex.Message, "登録結果", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
     End Sub
 #End Region

@@ -46,6 +46,7 @@ Partial Public Class FormMain
                 ColumnCount = cls_Config.cmb_GetEpgDays
             End If
             pnl_ProgramMain.Controls.Clear()
+            If pb_Program IsNot Nothing Then pb_Program.Dispose()
             pb_Program = New PictureBox
             pnl_ProgramMain.Controls.Add(pb_Program)
             pb_Program.Location = New Point(0, 0)
@@ -57,6 +58,7 @@ Partial Public Class FormMain
             AddHandler pb_Program.DoubleClick, AddressOf pb_Program_DoubleClick
             AddHandler pb_Program.MouseLeave, AddressOf pb_Program_MouseLeave
             AddHandler pb_Program.MouseHover, AddressOf pb_Program_MouseHover
+            If img_Program IsNot Nothing Then img_Program.Dispose()
             img_Program = New Bitmap(ColumnCount * Channel_Width - ColumnCount + 2, OneHour_Height * 24)
             ReDraw_Program()
         Catch ex As Exception

@@ -106,7 +106,7 @@ Partial Public Class FormConfig
                 .Text = cls_Config.fnt_Title
             End With
             chk_TitleBold.Checked = cls_Config.chk_TitleBold
-            nud_Title.Value = cls_Config.nud_Title
+            nud_Title.Value = Math.Max(nud_Title.Minimum, Math.Min(nud_Title.Maximum, CDec(cls_Config.nud_Title)))
             cbtn_Title.SelectedColor = ClassMain.Get_Color(cls_Config.cbtn_Title, Color.Blue)
 
             chk_DetailVisible.Checked = cls_Config.chk_DetailVisible
@@ -124,7 +124,7 @@ Partial Public Class FormConfig
                 .Text = cls_Config.fnt_Detail
             End With
             chk_DetailBold.Checked = cls_Config.chk_DetailBold
-            nud_Detail.Value = cls_Config.nud_Detail
+            nud_Detail.Value = Math.Max(nud_Detail.Minimum, Math.Min(nud_Detail.Maximum, CDec(cls_Config.nud_Detail)))
             cbtn_Detail.SelectedColor = ClassMain.Get_Color(cls_Config.cbtn_Detail, Color.Gray)
 
             With fnt_TimeLabel
@@ -140,7 +140,7 @@ Partial Public Class FormConfig
                 .EndUpdate()
                 .Text = cls_Config.fnt_TimeLabel
             End With
-            nud_TimeLabel.Value = cls_Config.nud_TimeLabel
+            nud_TimeLabel.Value = Math.Max(nud_TimeLabel.Minimum, Math.Min(nud_TimeLabel.Maximum, CDec(cls_Config.nud_TimeLabel)))
 
             With fnt_ChannelLabel
                 .Text = ""
@@ -170,7 +170,7 @@ Partial Public Class FormConfig
             Next
             cmb_ReservedClick.SelectedIndex = 0
 
-            nud_ChannelLabel.Value = cls_Config.nud_ChannelLabel
+            nud_ChannelLabel.Value = Math.Max(nud_ChannelLabel.Minimum, Math.Min(nud_ChannelLabel.Maximum, CDec(cls_Config.nud_ChannelLabel)))
 
             '画面
             rbo_FormStyleSystem.Checked = cls_Config.rbo_FormStyleSystem

@@ -51,7 +51,7 @@ Partial Class FormChannelEdit
         Me.txt_ChannelName.Name = "txt_ChannelName"
         Me.txt_ChannelName.Size = New System.Drawing.Size(196, 20)
         Me.txt_ChannelName.StateNormal.Back.Color1 = System.Drawing.Color.AliceBlue
-        Me.txt_ChannelName.StateNormal.Content.Color1 = System.Drawing.Color.AliceBlue
+        Me.txt_ChannelName.StateNormal.Content.Color1 = System.Drawing.Color.Black
         Me.txt_ChannelName.TabIndex = 2
         '
         'lbl_Url
@@ -117,7 +117,7 @@ Partial Class FormChannelEdit
         Me.txt_AreaChannel.Name = "txt_AreaChannel"
         Me.txt_AreaChannel.Size = New System.Drawing.Size(48, 20)
         Me.txt_AreaChannel.StateNormal.Back.Color1 = System.Drawing.Color.AliceBlue
-        Me.txt_AreaChannel.StateNormal.Content.Color1 = System.Drawing.Color.AliceBlue
+        Me.txt_AreaChannel.StateNormal.Content.Color1 = System.Drawing.Color.Black
         Me.txt_AreaChannel.TabIndex = 1
         '
         'lbl_Remocon

@@ -23,7 +23,7 @@ Public Class Part008ReserveRdChangeTests
         Return root
     End Function
 
-    ''' <summary>Starts 008 as 001 starts it for reservation 101 (FormMain.8.vb:202).</summary>
+    ''' <summary>Starts 008 as 001 starts it for reservation 101 (FormMain.MenuCommands.vb:206).</summary>
     Private Shared Function Change(root As String, script As String) As List(Of String)
         Return Harness.Run(Path.Combine(root, "plugin", "act_rec", "RESERVE_RD_CHANGE.exe"), "Part008ReserveRdChangeTests." & script,
             "FILE=Get_RD.dat", "ID=101", "DATE=300509", "CHANNEL=NHK1")

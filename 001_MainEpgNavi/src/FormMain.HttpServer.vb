@@ -277,7 +277,6 @@ Partial Public Class FormMain
                 str_Time = Format(Now(), "HH")
             End If
 
-            dv_UserChannel = dv_UserChannel
             Dim dv_Program As DataView = ClassMain.Read_dv_Program(str_Date, Path_Data_Epg)
             Dim dv_Reserved As DataView = ClassMain.Read_dv_Reserved(Path_Data_Rec)
 
@@ -351,12 +350,9 @@ Partial Public Class FormMain
 
         Try
 
-            dv_UserChannel = dv_UserChannel
             Dim dv_Reserved As DataView = ClassMain.Read_dv_Reserved(Path_Data_Rec)
 
             dv_Reserved = ClassMain.Remake_dv_Reserved(dv_Reserved)
-
-            hash_ChannelName = hash_ChannelName
 
             epg = epg & "<html><head><title>EpgNavi</title></head><body>【EpgNavi 予約一覧】</br>" & vbCrLf
 
@@ -402,8 +398,6 @@ Partial Public Class FormMain
             End If
 
             Dim dv_Program As DataView = ClassMain.Read_dv_Program(Path_Data_Epg & str_File)
-
-            hash_ChannelName = hash_ChannelName
 
             dv_Program.RowFilter = "ID='" & str_Id.Replace("'", "''") & "'"
 

@@ -732,7 +732,7 @@ Class ClassMain
             dt.Columns.Add(New DataColumn("MEMO", GetType(String)))
             If TargetDay <> "" Then
                 Dim ArrayList_tmp As ArrayList = New ArrayList()
-                Dim jimp As String = ""
+                Dim line As String = ""
                 ' Data files are selected by a yyMMdd prefix on the file name.
                 Dim ary = IO.Directory.GetFiles(Path_Data_Epg, TargetDay + "*.dat")
                 ArrayList_tmp.AddRange(ary)
@@ -744,8 +744,8 @@ Class ClassMain
                                 ' The file name is added as the first field, so each row records
                                 ' its source file in FILE_NAME. The remaining fields fill the
                                 ' other columns in order.
-                                jimp = IO.Path.GetFileName(ar_tmp) + "," + sr.ReadLine
-                                cells = jimp.Split(",")
+                                line = IO.Path.GetFileName(ar_tmp) + "," + sr.ReadLine
+                                cells = line.Split(",")
                                 dr = dt.NewRow
                                 ' ItemArray fills columns by position. A line with more fields
                                 ' than columns raises an error. Missing trailing fields stay null.
@@ -764,7 +764,7 @@ Class ClassMain
                 ' it loads the 9th, 10th and 11th.
                 For i As Integer = 0 To FormMain.cls_Config.cmb_GetEpgDays - 1
                     Dim ArrayList_tmp As ArrayList = New ArrayList()
-                    Dim jimp As String = ""
+                    Dim line As String = ""
 
                     If DateAndTime.Now.Hour >= 0 And DateAndTime.Now.Hour <= 4 Then
                         TargetDay = Format(DateAndTime.Now.Date.AddDays(i - 1), "yyMMdd")
@@ -779,8 +779,8 @@ Class ClassMain
                         Using fs = New FileStream(ar_tmp, FileMode.OpenOrCreate, FileAccess.Read)
                             Using sr As IO.StreamReader = New IO.StreamReader(fs, FormMain.enc_jis)
                                 Do While Not sr.EndOfStream
-                                    jimp = IO.Path.GetFileName(ar_tmp) + "," + sr.ReadLine
-                                    cells = jimp.Split(",")
+                                    line = IO.Path.GetFileName(ar_tmp) + "," + sr.ReadLine
+                                    cells = line.Split(",")
                                     dr = dt.NewRow
                                     dr.ItemArray = cells
                                     dt.Rows.Add(dr)
@@ -883,7 +883,7 @@ Class ClassMain
             dt.Columns.Add(New DataColumn("RUN_FLAG", GetType(String)))
             dt.Columns.Add(New DataColumn("MEMO", GetType(String)))
 
-            Dim jimp As String = ""
+            Dim line As String = ""
 
             ' Every *.dat file in the folder is read. Each line becomes one row, with the file
             ' name added as the first of its 21 columns.
@@ -895,8 +895,8 @@ Class ClassMain
                 Using fs = New FileStream(ar_tmp, FileMode.OpenOrCreate, FileAccess.Read)
                     Using sr As IO.StreamReader = New IO.StreamReader(fs, FormMain.enc_jis)
                         Do While Not sr.EndOfStream
-                            jimp = IO.Path.GetFileName(ar_tmp) + "," + sr.ReadLine
-                            cells = jimp.Split(",")
+                            line = IO.Path.GetFileName(ar_tmp) + "," + sr.ReadLine
+                            cells = line.Split(",")
                             dr = dt.NewRow
                             dr.ItemArray = cells
                             dt.Rows.Add(dr)
@@ -1287,25 +1287,25 @@ Class ClassMain
     Public Shared Function File_Parser(ByVal FilePath As String, ByVal Delimiter As String) As SortedList
 
         Dim FoundPos As Integer = 0
-        Dim jimp As String = ""
+        Dim line As String = ""
         Dim list As New SortedList
         Try
             Using fs = New FileStream(FilePath, FileMode.OpenOrCreate, FileAccess.Read)
                 Using sr As IO.StreamReader = New IO.StreamReader(fs, FormMain.enc_jis)
                     Do While Not sr.EndOfStream
-                        jimp = sr.ReadLine
+                        line = sr.ReadLine
                         ' Only the first delimiter splits the line, so the value may contain the
                         ' delimiter again. For example, "a=b=c" gives key "a" and value "b=c".
-                        ' Mid(jimp, FoundPos + 1) assumes a one-character delimiter.
-                        FoundPos = InStr(jimp, Delimiter)
+                        ' Mid(line, FoundPos + 1) assumes a one-character delimiter.
+                        FoundPos = InStr(line, Delimiter)
 
                         ' Lines whose first non-blank character is "#" are comments. Lines without
                         ' the delimiter are skipped.
-                        If Mid(jimp.Trim, 1, 1) <> "#" And FoundPos > 0 Then
+                        If Mid(line.Trim, 1, 1) <> "#" And FoundPos > 0 Then
                             ' SortedList returns Nothing for a missing key, so the first
                             ' definition of a key wins and later ones are ignored.
-                            If list.Item(Mid(jimp, 1, FoundPos - 1).Trim) Is Nothing Then
-                                list.Add(Mid(jimp, 1, FoundPos - 1).Trim, Mid(jimp, FoundPos + 1).Trim)
+                            If list.Item(Mid(line, 1, FoundPos - 1).Trim) Is Nothing Then
+                                list.Add(Mid(line, 1, FoundPos - 1).Trim, Mid(line, FoundPos + 1).Trim)
                             End If
                         End If
                     Loop
@@ -1323,18 +1323,18 @@ Class ClassMain
     Public Shared Function File_Parser_Hash(ByVal FilePath As String, ByVal Delimiter As String) As Hashtable
 
         Dim FoundPos As Integer = 0
-        Dim jimp As String = ""
+        Dim line As String = ""
         Dim list As New Hashtable
         Try
             Using fs = New FileStream(FilePath, FileMode.OpenOrCreate, FileAccess.Read)
                 Using sr As IO.StreamReader = New IO.StreamReader(fs, FormMain.enc_jis)
                     Do While Not sr.EndOfStream
-                        jimp = sr.ReadLine
-                        FoundPos = InStr(jimp, Delimiter)
+                        line = sr.ReadLine
+                        FoundPos = InStr(line, Delimiter)
 
-                        If Mid(jimp.Trim, 1, 1) <> "#" And FoundPos > 0 Then
-                            If list.Item(Mid(jimp, 1, FoundPos - 1).Trim) Is Nothing Then
-                                list.Add(Mid(jimp, 1, FoundPos - 1).Trim, Mid(jimp, FoundPos + 1).Trim)
+                        If Mid(line.Trim, 1, 1) <> "#" And FoundPos > 0 Then
+                            If list.Item(Mid(line, 1, FoundPos - 1).Trim) Is Nothing Then
+                                list.Add(Mid(line, 1, FoundPos - 1).Trim, Mid(line, FoundPos + 1).Trim)
                             End If
                         End If
                     Loop
@@ -1357,7 +1357,7 @@ Class ClassMain
     Public Shared Function Files_Parser(ByVal DirectoryPath As String, ByVal Delimiter As String) As SortedList
 
         Dim FoundPos As Integer = 0
-        Dim jimp As String = ""
+        Dim line As String = ""
         Dim list As New SortedList
         Dim ArrayList_tmp As ArrayList = New ArrayList()
 
@@ -1373,12 +1373,12 @@ Class ClassMain
                 Using fs = New FileStream(ar_tmp, FileMode.OpenOrCreate, FileAccess.Read)
                     Using sr As IO.StreamReader = New IO.StreamReader(fs, FormMain.enc_jis)
                         Do While Not sr.EndOfStream
-                            jimp = sr.ReadLine
-                            FoundPos = InStr(jimp, Delimiter)
+                            line = sr.ReadLine
+                            FoundPos = InStr(line, Delimiter)
 
-                            If Mid(jimp.Trim, 1, 1) <> "#" And FoundPos > 0 Then
-                                If list.Item(Mid(jimp, 1, FoundPos - 1).Trim) Is Nothing Then
-                                    list.Add(Mid(jimp, 1, FoundPos - 1).Trim, Mid(jimp, FoundPos + 1).Trim)
+                            If Mid(line.Trim, 1, 1) <> "#" And FoundPos > 0 Then
+                                If list.Item(Mid(line, 1, FoundPos - 1).Trim) Is Nothing Then
+                                    list.Add(Mid(line, 1, FoundPos - 1).Trim, Mid(line, FoundPos + 1).Trim)
                                 End If
                             End If
                         Loop

@@ -123,12 +123,8 @@ Public Class FormConfigMail
             ' becomes 110.
             If Me.txt_PopPort.Text.Trim = "" Or Me.txt_PopPort.Text.Trim = "0" Then
                 cls_Config.Mail_PopPort = 110
-            ElseIf IsNumeric(Me.txt_PopPort.Text.Trim) = True Then
-                cls_Config.Mail_PopPort = Me.txt_PopPort.Text.Trim
             Else
-                MessageBox.Show("ポートは半角数字で入力してください", "入力エラー", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
-                Me.txt_PopPort.Focus()
-                Exit Sub
+                cls_Config.Mail_PopPort = Me.txt_PopPort.Text.Trim
             End If
 
             If Me.chk_Pro.Checked Then

@@ -482,7 +482,6 @@ Partial Public Class FormMain
                     Next
                 End If
             Next
-            g.Dispose()
             'pictureBoxに背景を表示するimageを設定する
             pb_Program.Image = img_Program
             'ヒットした数を表示する

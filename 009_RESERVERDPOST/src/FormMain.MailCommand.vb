@@ -25,7 +25,6 @@ Partial Public Class FormMain
                             "PASS " & cls_Config.Mail_MailPass & Chr(10) & _
                             "QUIT" & Chr(10))
                 End Using
-                tcp.Close()
             End If
         Catch ex As Exception
             ClassMain.Write_Error("PopBeforeSMTP", ex.Message)

@@ -38,9 +38,7 @@ Partial Public Class FormMain
                 Week_Mode = False
                 Create_Tab()
                 Me.pnl_ProgramMain.Controls.Clear()
-                If pb_Program IsNot Nothing Then
-                    pb_Program.Dispose()
-                End If
+                If pb_Program IsNot Nothing Then pb_Program.Dispose()
                 pb_Program = New PictureBox
                 Me.pnl_ProgramMain.Controls.Add(pb_Program)
                 pb_Program.Location = New Point(0, 0)
@@ -56,9 +54,7 @@ Partial Public Class FormMain
                 AddHandler pb_Program.MouseLeave, AddressOf pb_Program_MouseLeave
                 AddHandler pb_Program.MouseHover, AddressOf pb_Program_MouseHover
                 'ただ描画だけ行う
-                If img_Program IsNot Nothing Then
-                    img_Program.Dispose()
-                End If
+                If img_Program IsNot Nothing Then img_Program.Dispose()
                 img_Program = New Bitmap(dv_UserChannel.Count * Channel_Width - dv_UserChannel.Count + 2, OneHour_Height * 24)
                 ReDraw_Program()
             End If

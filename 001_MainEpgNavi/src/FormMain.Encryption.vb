@@ -15,15 +15,15 @@ Partial Public Class FormMain
 
     Public Delegate Sub DownFinishDelegate()
 
-#Region "DES暗号化･復号化"
+#Region "AES暗号化･復号化"
 
     ''' <summary>
-    ''' DES暗号化
+    ''' AES暗号化
     ''' </summary>
     ''' <param name="str">暗号化する文字列</param>
     ''' <param name="key">共有鍵</param>
     ''' <returns>暗号化された文字列</returns>
-    ''' <remarks>キーは半角英数8文字</remarks>
+    ''' <remarks>キーは半角英数32文字</remarks>
     Function EncryptString(ByVal str As String, ByVal key As String) As String
 
         Dim crypted As String = ""
@@ -31,10 +31,10 @@ Partial Public Class FormMain
             Dim bufStr As Byte() = System.Text.Encoding.UTF8.GetBytes(str)
 
             '暗号化オブジェクト作成
-            Dim csp As New DESCryptoServiceProvider()
+            Dim csp As New AesCryptoServiceProvider()
             '共有鍵をバイト配列にする
             Dim bufKey As Byte() = System.Text.Encoding.UTF8.GetBytes(key)
-            'DES共有鍵をセットする
+            'AES共有鍵をセットする
             csp.Key = ResizeBytesArray(bufKey, csp.Key.Length)
             '初期化ベクトルにも共有鍵セット
             csp.IV = ResizeBytesArray(bufKey, csp.IV.Length)
@@ -72,22 +72,22 @@ Partial Public Class FormMain
 
 
     ''' <summary>
-    ''' DES復号化
+    ''' AES復号化
     ''' </summary>
     ''' <param name="str">復号化する文字列</param>
     ''' <param name="key">共有鍵</param>
     ''' <returns>復号化された文字列</returns>
-    ''' <remarks>キーは半角英数8文字</remarks>
+    ''' <remarks>キーは半角英数32文字</remarks>
     Function DecryptString(ByVal str As String, ByVal key As String) As String
 
         Dim decrypted As String = ""
         Try
 
             '暗号化オブジェクト作成
-            Dim csp As New DESCryptoServiceProvider
+            Dim csp As New AesCryptoServiceProvider
             '共有鍵をバイト配列にする
             Dim bufKey As Byte() = System.Text.Encoding.UTF8.GetBytes(key)
-            'DES共有鍵をセットする
+            'AES共有鍵をセットする
             csp.Key = ResizeBytesArray(bufKey, csp.Key.Length)
             '初期化ベクトルにも共有鍵セット
             csp.IV = ResizeBytesArray(bufKey, csp.IV.Length)

@@ -118,6 +118,21 @@ Public Class Part001HttpServerTests
     End Sub
 
     <Fact>
+    Public Sub Login_BrowsersConnectingTogetherEachGetTheirPage()
+        ' Four connections are open before any request is sent; each gets its own page.
+        For round = 1 To 5
+            Dim clients = Enumerable.Range(0, 4).Select(Function(i) New TcpClient("127.0.0.1", S.Port) With {.ReceiveTimeout = 5000}).ToList()
+            Dim req = Encoding.Default.GetBytes("GET / HTTP/1.0" & vbCrLf & vbCrLf)
+            clients.ForEach(Sub(c) c.GetStream().Write(req, 0, req.Length))
+            For Each c In clients
+                Using r As New StreamReader(c.GetStream(), Encoding.Default)
+                    Assert.Contains("<input name='password' type='password' >", r.ReadToEnd())
+                End Using
+            Next
+        Next
+    End Sub
+
+    <Fact>
     Public Sub Login_WrongPasswordAndExpiredSessionGetTheirMessages()
         Assert.Contains("パスワードが違います", S.Request("POST", "/menu.htm", "password=abcdf"))
         Assert.Contains("パスワードが違います", S.Request("POST", "/menu.htm", "password="))

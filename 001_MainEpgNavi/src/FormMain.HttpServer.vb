@@ -10,7 +10,7 @@ Partial Public Class FormMain
 
 #End Region
 
-    Public Sub run()
+    Public Sub run(ByVal client As TcpClient)
         Dim recv_data As String = ""
         ''デコードした文字列を格納するための変数
         Dim method As String = ""

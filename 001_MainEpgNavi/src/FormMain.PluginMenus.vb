@@ -358,10 +358,10 @@ Partial Public Class FormMain
             ' AcceptTcpClient blocks, so this loop holds its thread until an exception ends it,
             ' and that exception is logged.
             While (True)
-                ' Each accepted connection replaces client before its own thread is started.
-                client = listener.AcceptTcpClient()
+                ' Each accepted connection is handed to its own thread.
+                Dim client As System.Net.Sockets.TcpClient = listener.AcceptTcpClient()
                 '接続されたとき(別スレッドを用意)
-                Dim thread As New System.Threading.Thread(AddressOf run)
+                Dim thread As New System.Threading.Thread(Sub() run(client))
                 thread.Start()
             End While
         Catch ex As Exception

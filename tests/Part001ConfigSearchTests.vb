@@ -130,6 +130,8 @@ Public Class Part001ConfigSearchTests
         CType(Ui.Field(f, "clb_GetEpg"), ListBox).SelectedIndex = 0
         Ui.Log("DESCRIPTION " & CType(Ui.Field(f, "txt_GetEpg"), TextBox).Text)
         CType(Ui.Field(f, "clb_ActEpg"), ListBox).SelectedIndex = 1
+        ' A plug-in removed while the dialog is open stays in the list that the move rebuilds.
+        File.Delete(Ui.Field(f, "Path_Plugin_ActEpg") & "search_google.exe")
         Ui.Click(f, "btn_ActEpgUp")
         Dim actRec = CType(Ui.Field(f, "clb_ActRec"), CheckedListBox)
         actRec.SetItemChecked(0, True)

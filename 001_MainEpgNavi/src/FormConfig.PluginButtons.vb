@@ -64,10 +64,9 @@ Partial Public Class FormConfig
                     ReDim Preserve ActEpg_Path(cnt)
                     ReDim Preserve ActEpg_Desctiption(cnt)
 
-                    ' If a plugin file is missing, GetVersionInfo throws and the Catch logs it.
-                    ' The list and both arrays then hold only the entries rebuilt before that
-                    ' point.
-                    verInfo = FileVersionInfo.GetVersionInfo(Path_Plugin_ActEpg & ary_aftData(cnt))
+                    ' A plugin file removed since the list was filled keeps its place, with no
+                    ' description.
+                    verInfo = If(File.Exists(Path_Plugin_ActEpg & ary_aftData(cnt)), FileVersionInfo.GetVersionInfo(Path_Plugin_ActEpg & ary_aftData(cnt)), Nothing)
 
                     clb_ActEpg.Items.Add _
                         ( _
@@ -86,7 +85,7 @@ Partial Public Class FormConfig
                     ActEpg_Path(cnt) = Path.GetFileName(Path_Plugin_ActEpg & ary_aftData(cnt))
                     ' This keeps the description array on the same index as the path array. Both
                     ' are written for the same cnt.
-                    ActEpg_Desctiption(cnt) = verInfo.Comments
+                    ActEpg_Desctiption(cnt) = If(verInfo Is Nothing, "", verInfo.Comments)
 
                 Next
 
@@ -154,7 +153,7 @@ Partial Public Class FormConfig
                     ReDim Preserve GetRec_Path(cnt)
                     ReDim Preserve GetRec_Desctiption(cnt)
 
-                    verInfo = FileVersionInfo.GetVersionInfo(Path_Plugin_Getrec & ary_aftData(cnt))
+                    verInfo = If(File.Exists(Path_Plugin_Getrec & ary_aftData(cnt)), FileVersionInfo.GetVersionInfo(Path_Plugin_Getrec & ary_aftData(cnt)), Nothing)
 
                     clb_GetRec.Items.Add _
                         ( _
@@ -166,7 +165,7 @@ Partial Public Class FormConfig
                         )
                     clb_GetRec.SetItemChecked(cnt, True)
                     GetRec_Path(cnt) = Path.GetFileName(Path_Plugin_Getrec & ary_aftData(cnt))
-                    GetRec_Desctiption(cnt) = verInfo.Comments
+                    GetRec_Desctiption(cnt) = If(verInfo Is Nothing, "", verInfo.Comments)
 
                 Next
 
@@ -229,7 +228,7 @@ Partial Public Class FormConfig
                     ReDim Preserve GetRec_Path(cnt)
                     ReDim Preserve GetRec_Desctiption(cnt)
 
-                    verInfo = FileVersionInfo.GetVersionInfo(Path_Plugin_Getrec & ary_aftData(cnt))
+                    verInfo = If(File.Exists(Path_Plugin_Getrec & ary_aftData(cnt)), FileVersionInfo.GetVersionInfo(Path_Plugin_Getrec & ary_aftData(cnt)), Nothing)
 
                     clb_GetRec.Items.Add _
                         ( _
@@ -241,7 +240,7 @@ Partial Public Class FormConfig
                         )
                     clb_GetRec.SetItemChecked(cnt, True)
                     GetRec_Path(cnt) = Path.GetFileName(Path_Plugin_Getrec & ary_aftData(cnt))
-                    GetRec_Desctiption(cnt) = verInfo.Comments
+                    GetRec_Desctiption(cnt) = If(verInfo Is Nothing, "", verInfo.Comments)
 
                 Next
 
@@ -303,7 +302,7 @@ Partial Public Class FormConfig
                     ReDim Preserve ActRec_Path(cnt)
                     ReDim Preserve ActRec_Desctiption(cnt)
 
-                    verInfo = FileVersionInfo.GetVersionInfo(Path_Plugin_ActRec & ary_aftData(cnt))
+                    verInfo = If(File.Exists(Path_Plugin_ActRec & ary_aftData(cnt)), FileVersionInfo.GetVersionInfo(Path_Plugin_ActRec & ary_aftData(cnt)), Nothing)
 
                     clb_ActRec.Items.Add _
                         ( _
@@ -315,7 +314,7 @@ Partial Public Class FormConfig
                         )
                     clb_ActRec.SetItemChecked(cnt, True)
                     ActRec_Path(cnt) = Path.GetFileName(Path_Plugin_ActRec & ary_aftData(cnt))
-                    ActRec_Desctiption(cnt) = verInfo.Comments
+                    ActRec_Desctiption(cnt) = If(verInfo Is Nothing, "", verInfo.Comments)
 
                 Next
 
@@ -377,7 +376,7 @@ Partial Public Class FormConfig
                     ReDim Preserve ActRec_Path(cnt)
                     ReDim Preserve ActRec_Desctiption(cnt)
 
-                    verInfo = FileVersionInfo.GetVersionInfo(Path_Plugin_ActRec & ary_aftData(cnt))
+                    verInfo = If(File.Exists(Path_Plugin_ActRec & ary_aftData(cnt)), FileVersionInfo.GetVersionInfo(Path_Plugin_ActRec & ary_aftData(cnt)), Nothing)
 
                     clb_ActRec.Items.Add _
                         ( _
@@ -389,7 +388,7 @@ Partial Public Class FormConfig
                         )
                     clb_ActRec.SetItemChecked(cnt, True)
                     ActRec_Path(cnt) = Path.GetFileName(Path_Plugin_ActRec & ary_aftData(cnt))
-                    ActRec_Desctiption(cnt) = verInfo.Comments
+                    ActRec_Desctiption(cnt) = If(verInfo Is Nothing, "", verInfo.Comments)
 
                 Next
 

@@ -445,14 +445,14 @@ Partial Public Class FormConfig
                     'データの登録
                     ReDim Preserve GetEpg_Path(i_cnt)
                     ReDim Preserve GetEpg_Desctiption(i_cnt)
-                    Stp_file = FileVersionInfo.GetVersionInfo(Path_Plugin_Getepg & Stp_Array2(i_cnt))
+                    Stp_file = If(File.Exists(Path_Plugin_Getepg & Stp_Array2(i_cnt)), FileVersionInfo.GetVersionInfo(Path_Plugin_Getepg & Stp_Array2(i_cnt)), Nothing)
 
                     clb_GetEpg.Items.Add(Get_MenuName(Path_Plugin_Getepg & Stp_Array2(i_cnt), True))
 
                     clb_GetEpg.SetItemChecked(i_cnt, True)
 
                     GetEpg_Path(i_cnt) = Path.GetFileName(Path_Plugin_Getepg & Stp_Array2(i_cnt)) '格納処理
-                    GetEpg_Desctiption(i_cnt) = Stp_file.Comments
+                    GetEpg_Desctiption(i_cnt) = If(Stp_file Is Nothing, "", Stp_file.Comments)
                 Next i_cnt
             End If
         Catch ex As Exception
@@ -498,12 +498,12 @@ Partial Public Class FormConfig
                     'データの登録
                     ReDim Preserve GetEpg_Path(i_cnt)
                     ReDim Preserve GetEpg_Desctiption(i_cnt)
-                    Stp_file = FileVersionInfo.GetVersionInfo(Path_Plugin_Getepg & Stp_Array2(i_cnt))
+                    Stp_file = If(File.Exists(Path_Plugin_Getepg & Stp_Array2(i_cnt)), FileVersionInfo.GetVersionInfo(Path_Plugin_Getepg & Stp_Array2(i_cnt)), Nothing)
 
                     clb_GetEpg.Items.Add(Get_MenuName(Path_Plugin_Getepg & Stp_Array2(i_cnt), True))
                     clb_GetEpg.SetItemChecked(i_cnt, True)
                     GetEpg_Path(i_cnt) = Path.GetFileName(Path_Plugin_Getepg & Stp_Array2(i_cnt)) '格納処理
-                    GetEpg_Desctiption(i_cnt) = Stp_file.Comments
+                    GetEpg_Desctiption(i_cnt) = If(Stp_file Is Nothing, "", Stp_file.Comments)
                 Next i_cnt
             End If
         Catch ex As Exception
@@ -545,14 +545,14 @@ Partial Public Class FormConfig
                     'データの登録
                     ReDim Preserve ActEpg_Path(i_cnt)
                     ReDim Preserve ActEpg_Desctiption(i_cnt)
-                    Stp_file = FileVersionInfo.GetVersionInfo(Path_Plugin_ActEpg & Stp_Array2(i_cnt))
+                    Stp_file = If(File.Exists(Path_Plugin_ActEpg & Stp_Array2(i_cnt)), FileVersionInfo.GetVersionInfo(Path_Plugin_ActEpg & Stp_Array2(i_cnt)), Nothing)
 
                     clb_ActEpg.Items.Add(Get_MenuName(Path_Plugin_ActEpg & Stp_Array2(i_cnt), True))
 
                     clb_ActEpg.SetItemChecked(i_cnt, True)
 
                     ActEpg_Path(i_cnt) = Path.GetFileName(Path_Plugin_ActEpg & Stp_Array2(i_cnt)) '格納処理
-                    ActEpg_Desctiption(i_cnt) = Stp_file.Comments
+                    ActEpg_Desctiption(i_cnt) = If(Stp_file Is Nothing, "", Stp_file.Comments)
                 Next i_cnt
             End If
         Catch ex As Exception

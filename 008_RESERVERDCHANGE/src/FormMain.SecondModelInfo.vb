@@ -497,7 +497,7 @@ Partial Public Class FormMain
                                     End If
                                 Case "dvdchapter_value"
                                     If cls_Config.RD_Model_EXT Then
-                                        Call Make_ArrayList(str, Me.ary_BAudioAutoChapter)
+                                        Call Make_ArrayList(str, Me.ary_BDvdAutoChapter)
                                     End If
 
 

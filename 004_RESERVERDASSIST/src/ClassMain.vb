@@ -180,16 +180,15 @@ Public Class ClassMain
                         Dim c0_Limit As Integer = 0 'CH+ のクリック可能回数
                         Dim c4_Limit As Integer = 0 '放送日 の１クリックで動く時間
 
-                        ' Now.Hour runs from 0 to 23, so case 24 never matches. Hour 0 matches no
-                        ' case, which leaves both counts at 0, so no CH+ or date keys are sent.
+                        ' Hour 0 is the last hour of the 22:00-24:00 band.
                         Select Case Now.Hour
-                            Case 22, 23, 24
-                                ' From 22:00 the base day is tomorrow.
-                                c0_Limit = DateDiff(DateInterval.Day, Now.AddDays(1).Date, DateSerial(dv_Program.Item(0).Row("DATA_DATE_Y"), dv_Program.Item(0).Row("DATA_DATE_M"), dv_Program.Item(0).Row("DATA_DATE_D")))
+                            Case 22, 23, 0
+                                ' From 22:00 the base day is the next one, which has begun by 00:00.
+                                c0_Limit = DateDiff(DateInterval.Day, Now.AddHours(2).Date, DateSerial(dv_Program.Item(0).Row("DATA_DATE_Y"), dv_Program.Item(0).Row("DATA_DATE_M"), dv_Program.Item(0).Row("DATA_DATE_D")))
                                 ' Start-hour bands are 01-04, 05-09, 10-13, 14-17, 18-21 and
                                 ' 22-24. In every block below, c4_Limit is the program's band
-                                ' index minus the current hour's band index minus one, with 22-23
-                                ' o'clock counted as the band before the next day's 01-04. For
+                                ' index minus the current hour's band index minus one, with 22 to
+                                ' 0 o'clock counted as the band before the next day's 01-04. For
                                 ' example, at 11:00 a start of 19:xx gives 1. A start hour of 00
                                 ' matches no case and leaves c4_Limit at 0.
                                 Select Case Mid(dv_Program.Item(0).Row("START_TIME"), 1, 2)
@@ -603,9 +602,10 @@ Public Class ClassMain
             webreq.UserAgent = "Mozilla/4.0 (compatible; MSIE 6.0; Windows XP)"
             webreq.Referer = "http://" & SERVER & "/"
 
-            ' Auth is fetched once per run by an unauthenticated probe and then sent unchanged
-            ' with every later key. Another probe happens only when the result is empty.
-            If Auth = "" Then Auth = rd_connect(path)
+            ' A Basic value is fetched once per run by an unauthenticated probe and then sent
+            ' unchanged with every later key. A Digest value names its path and nonce, so each
+            ' key probes again, as does an empty result.
+            If Auth = "" OrElse Auth.StartsWith("Digest") Then Auth = rd_connect(path)
 
             If Auth <> "" Then webreq.Headers.Add(HttpRequestHeader.Authorization, Auth)
 

@@ -224,7 +224,6 @@ Partial Public Class FormMain
 
     '*** OpenTuner用
     Dim listener As TcpListener
-    Dim client As TcpClient
 
     'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
     <System.Diagnostics.DebuggerNonUserCode()> _

@@ -43,8 +43,9 @@ Public Class Part004ReserveRdAssistTests
     Public Sub Keys_JustAfterMidnight_CountFromTheDayThatHasBegun()
         ' A time zone in which the recorder's owner runs the plug-in at 00:xx.
         Do While Date.UtcNow.Minute = 59 : Threading.Thread.Sleep(1000) : Loop
-        Dim zone = "Etc/GMT" & If(Date.UtcNow.Hour <= 12, "+" & Date.UtcNow.Hour, "-" & (24 - Date.UtcNow.Hour))
-        Dim day = TimeZoneInfo.ConvertTimeFromUtc(Date.UtcNow, TimeZoneInfo.FindSystemTimeZoneById(zone)).Date
+        Dim utc = Date.UtcNow
+        Dim zone = "Etc/GMT" & If(utc.Hour <= 12, "+" & utc.Hour, "-" & (24 - utc.Hour))
+        Dim day = TimeZoneInfo.ConvertTimeFromUtc(utc, TimeZoneInfo.FindSystemTimeZoneById(zone)).Date
         Using rec As New Harness.Recorder()
             Dim file = ""
             Dim exe = Install(rec.Port, day.AddDays(2), file)
